@@ -1,0 +1,3 @@
+Public Class MG004DataAccess
+
+End Class

@@ -1,0 +1,10 @@
+Public Class MG011Model
+    Inherits MoshidesyoModel
+
+    Public Property MolFilePict As String
+    ''' <summary>
+    ''' Starts as Nothing, not an empty list, so check it before looping.
+    ''' </summary>
+    Public Property ZenMoshidesyoModelYoto As List(Of MoshidesyoYotoModel)
+
+End Class
