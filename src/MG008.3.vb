@@ -17,11 +17,6 @@ Partial Public Class MG008
     Private Property _zenKaiCode As String
     Private Property _kind As String
 
-    ''' <summary>
-    ''' MOLファイル
-    ''' </summary>
-    ''' <remarks></remarks>
-    Private Property _molFile As String
 
     ''' <summary>
     ''' True only while the Load handler is running.
@@ -522,7 +517,7 @@ Partial Public Class MG008
         ' Assigning SelectedText replaces only the highlighted part of the name and leaves the
         ' text around it as it was. The three buttons below work the same way with their own
         ' marker.
-        BUTSUNAME.SelectedText = AddSpecialString(BUTSUNAME.SelectedText, SpecialStrging.upper)
+        BUTSUNAME.SelectedText = AddSpecialString(BUTSUNAME.SelectedText, SpecialStrging.UETSUKI)
 
     End Sub
 
@@ -535,7 +530,7 @@ Partial Public Class MG008
         ByVal e As System.EventArgs
         )
 
-        BUTSUNAME.SelectedText = AddSpecialString(BUTSUNAME.SelectedText, SpecialStrging.sub_num)
+        BUTSUNAME.SelectedText = AddSpecialString(BUTSUNAME.SelectedText, SpecialStrging.SHITATSUKI)
 
     End Sub
 

@@ -101,12 +101,12 @@ Partial Public Class MG008
             '用途コード
             Dim cnt As Integer = 0
             If modelMG008.MoshidesyoModelYoto IsNot Nothing Then
-                For Each mode In modelMG008.MoshidesyoModelYoto
+                For Each yoto In modelMG008.MoshidesyoModelYoto
                     ' Each stored use code must have at least three characters. At most six
                     ' entries fit the six controls; a seventh would index past YotoList.
-                    YotoList(cnt).YotoCode1 = mode.Yotocode.Substring(0, 1)
-                    YotoList(cnt).YotoCode2 = mode.Yotocode.Substring(1, 1)
-                    YotoList(cnt).YotoCode3 = mode.Yotocode.Substring(2, 1)
+                    YotoList(cnt).YotoCode1 = yoto.Yotocode.Substring(0, 1)
+                    YotoList(cnt).YotoCode2 = yoto.Yotocode.Substring(1, 1)
+                    YotoList(cnt).YotoCode3 = yoto.Yotocode.Substring(2, 1)
                     cnt += 1
                 Next
             Else
@@ -157,12 +157,12 @@ Partial Public Class MG008
                 '用途コード
                 cnt = 0
                 If modelMG008.MoshidesyoModelYoto IsNot Nothing Then
-                    For Each mode In modelMG008.MoshidesyoModelYoto
+                    For Each yoto In modelMG008.MoshidesyoModelYoto
                         ' These are filled from the same MoshidesyoModelYoto as the current-year
                         ' controls, starting again at the first control.
-                        ZenYotoList(cnt).YotoCode1 = mode.Yotocode.Substring(0, 1)
-                        ZenYotoList(cnt).YotoCode2 = mode.Yotocode.Substring(1, 1)
-                        ZenYotoList(cnt).YotoCode3 = mode.Yotocode.Substring(2, 1)
+                        ZenYotoList(cnt).YotoCode1 = yoto.Yotocode.Substring(0, 1)
+                        ZenYotoList(cnt).YotoCode2 = yoto.Yotocode.Substring(1, 1)
+                        ZenYotoList(cnt).YotoCode3 = yoto.Yotocode.Substring(2, 1)
                         cnt += 1
                     Next
                 End If

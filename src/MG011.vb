@@ -40,11 +40,11 @@ Partial Public Class MG011
 
 #Region "メンバー変数"
     ''' <summary>モデルクラス</summary>
-    Private modelMG011 As MG011Model
+    Private modelMG011 As New MG011Model
     ''' <summary>ビジネスクラス</summary>
-    Private businessMG011 As MG011Business
+    Private businessMG011 As New MG011Business
     ''' <summary>ユーティリティクラス</summary>
-    Private util As Utils
+    Private util As New Utils
     ''' <summary>引き継ぎパラメータ(一覧からダブルクリックされたときの申込書No)</summary>
     Private Shared _moshideNoParam As String
     ''' <summary>引き継ぎパラメータ(年度)</summary>

@@ -48,7 +48,7 @@ Partial Public Class MG013
     ''' Like every handler here, it goes through DoProc with its own name taken by reflection, so
     ''' renaming a handler changes the name DoProc receives.
     ''' </summary>
-    Private Sub MG013_Load(sender As Object, e As EventArgs)
+    Private Sub MG013_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DoProc(AddressOf Proc_MG013_Load, sender, e, System.Reflection.MethodBase.GetCurrentMethod().Name)
     End Sub
     Private Sub PREVIEW_BTN_Click(sender As Object, e As EventArgs) Handles PREVIEW_BTN.Click

@@ -37,15 +37,15 @@ Partial Public Class MG013
     Friend WithEvents COL_HENDO_FLG As DataGridViewTextBoxColumn
 
     'モデルクラス
-    Private modelMG013 As MG013Model
+    Private modelMG013 As New MG013Model
 
     'ビジネスロジッククラス
-    Private businessMG013 As MG013Business
+    Private businessMG013 As New MG013Business
 
     'ユーティリティクラス
-    Private util As Utils
+    Private util As New Utils
 
-    Private soseiUtils As SeibunSoseiUtils
+    Private soseiUtils As New SeibunSoseiUtils
 
     'モデルクラスをセットする時に加算する値
     Private Const FILE_OFFSET As Integer = 20

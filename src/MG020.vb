@@ -66,7 +66,7 @@ Public Class MG020
     End Sub
 
     Private Sub Proc_MG020_load(sender As Object, e As EventArgs)
-        Common.AppStorage.pgid = "MG020"
+        AppStorage.pgid = "MG020"
         '定性教示の場合は、構造式または示性式は非表示にする
         If (moshideKind = KBN_11_TEISEISAN) Then
             SELECT_KOUZOUSHIKI.Visible = False

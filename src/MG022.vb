@@ -194,7 +194,7 @@ Public Class MG022
         Dim strFilePath As String
         'ファイル保存ダイアログ呼び出し
 
-        strFilePath = Common.DialogUtils.ShowSaveFileDialog(Me.URAGAKI_FILE.Text, "PDF|*.pdf")
+        strFilePath = DialogUtils.ShowSaveFileDialog(Me.URAGAKI_FILE.Text, "PDF|*.pdf")
 
         '対象ファイルに書き込む
         If (Not String.IsNullOrEmpty(strFilePath)) Then

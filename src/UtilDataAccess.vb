@@ -63,4 +63,11 @@ Public Class UtilDataAccess
         Return dba.SqlAdapterFill(True).Tables(0)
 
     End Function
+
+    ''' <summary>区分コード取得</summary>
+    ''' <returns>汎用区分マスタの区分ID・区分名称・コード</returns>
+    Public Function GetKbnCodeList() As DataTable
+        dba.SqlAdapterNew(" SELECT [KBNID], [KBNNAME], [CODE] FROM [T5_HANYOKBN] ")
+        Return dba.SqlAdapterFill(True).Tables(0)
+    End Function
 End Class

@@ -1,0 +1,93 @@
+''' <summary>
+''' 申出システムのユーティリティ。プロジェクトの型・DBを使う共通処理（区分コード、受付番号、コンボ）を持つ。
+''' </summary>
+Public Class Utils
+    Inherits Common.Utils
+
+    ''' <summary>
+    ''' 汎用区分マスタから区分コードを読み込み、Constants.KBN_xx_名称 に設定する
+    ''' </summary>
+    Public Sub GetKbnCode()
+        Dim dt As DataTable
+        Using da As New UtilDataAccess(New DBAccess(OfferModule.accessDbPath))
+            dt = da.GetKbnCodeList()
+        End Using
+        For Each row As DataRow In dt.Rows
+            Dim prop = GetType(Constants).GetProperty("KBN_" & row("KBNID").ToString & "_" & row("KBNNAME").ToString)
+            If prop IsNot Nothing Then
+                prop.SetValue(Nothing, row("CODE").ToString)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' 受付番号（法人番号＋年度下2桁＋連番4桁）を採番してモデルに設定する
+    ''' </summary>
+    ''' <param name="dt">同じ年度・法人の受付番号一覧</param>
+    Public Sub GetUkeNo(dt As DataTable, model As MoshidesyoModel)
+        Dim used As New HashSet(Of Integer)
+        For Each row As DataRow In dt.Rows
+            Dim ukeno As String = row(0).ToString
+            Dim no As Integer
+            If ukeno.Length >= 19 AndAlso Integer.TryParse(ukeno.Substring(15, 4), no) Then
+                used.Add(no)
+            End If
+        Next
+        Dim nextNo As Integer = If(used.Count = 0, 1, used.Max + 1)
+        If nextNo > 9999 Then
+            nextNo = Enumerable.Range(1, 9999).FirstOrDefault(Function(n) Not used.Contains(n))
+            If nextNo = 0 Then
+                Throw New Common.BusinessException(GetMessage("MGE024"))
+            End If
+        End If
+        model.UkeNo = model.KaiCode & model.Nendo.Substring(model.Nendo.Length - 2) & nextNo.ToString("0000")
+    End Sub
+
+    ''' <summary>
+    ''' 処理年コンボ：登録済の過去の年と今年・来年
+    ''' </summary>
+    Public Sub SetSyoriYearComboBox(cmb As ComboBox)
+        Dim thisYear As Integer = Date.Today.Year
+        Dim years As New SortedSet(Of String) From {thisYear.ToString, (thisYear + 1).ToString}
+        Using da As New UtilDataAccess(New DBAccess(OfferModule.accessDbPath))
+            For Each row As DataRow In da.GetShoriYearComboList(thisYear.ToString).Rows
+                years.Add(row("NENGETSU").ToString)
+            Next
+        End Using
+        Dim list As New List(Of String) From {""}
+        list.AddRange(years)
+        SetItems(cmb, list)
+    End Sub
+
+    ''' <summary>
+    ''' 処理月コンボ：01～12
+    ''' </summary>
+    Public Sub SetSyoriMonthComboBox(cmb As ComboBox)
+        Dim list As New List(Of String) From {""}
+        list.AddRange(Enumerable.Range(1, 12).Select(Function(m) m.ToString("00")))
+        SetItems(cmb, list)
+    End Sub
+
+    Private Sub SetItems(cmb As ComboBox, items As List(Of String))
+        Dim dt As New DataTable
+        dt.Columns.Add("VALUE")
+        For Each item In items
+            dt.Rows.Add(item)
+        Next
+        cmb.DisplayMember = "VALUE"
+        cmb.ValueMember = "VALUE"
+        cmb.DataSource = dt
+    End Sub
+
+    ''' <summary>
+    ''' 申出者コンボ：ログイン担当者の申出者（値：法人番号、表示：法人番号＋法人名）
+    ''' </summary>
+    Public Sub SetKaiCodeAndHojinNameCombBox(cmb As ComboBox)
+        Using da As New UtilDataAccess(New DBAccess(OfferModule.accessDbPath))
+            cmb.DisplayMember = "HOJINNAME"
+            cmb.ValueMember = "KAICODE"
+            cmb.DataSource = da.GetKaiCodeAndHojinName()
+        End Using
+    End Sub
+
+End Class
