@@ -69,15 +69,61 @@ Public Class Utils
     End Sub
 
     Private Sub SetItems(cmb As ComboBox, items As List(Of String))
-        Dim dt As New DataTable
-        dt.Columns.Add("VALUE")
-        For Each item In items
-            dt.Rows.Add(item)
-        Next
-        cmb.DisplayMember = "VALUE"
-        cmb.ValueMember = "VALUE"
-        cmb.DataSource = dt
+        Dim list As New ValueList
+        list.AddRange(items)
+        cmb.DisplayMember = ValueList.VALUE
+        cmb.ValueMember = ValueList.VALUE
+        cmb.DataSource = list
     End Sub
+
+    ''' <summary>
+    ''' 年・月コンボの値リスト。列VALUEは値そのもの。一覧にない値（DBNull等）を渡しても
+    ''' GetItemTextがその値を返すよう、どの値からも読める列にしている。
+    ''' </summary>
+    Private Class ValueList
+        Inherits List(Of String)
+        Implements System.ComponentModel.ITypedList
+
+        Public Const VALUE As String = "VALUE"
+
+        Public Function GetItemProperties(listAccessors() As System.ComponentModel.PropertyDescriptor) As System.ComponentModel.PropertyDescriptorCollection Implements System.ComponentModel.ITypedList.GetItemProperties
+            Return New System.ComponentModel.PropertyDescriptorCollection({New ValueProperty})
+        End Function
+
+        Public Function GetListName(listAccessors() As System.ComponentModel.PropertyDescriptor) As String Implements System.ComponentModel.ITypedList.GetListName
+            Return String.Empty
+        End Function
+
+        Private Class ValueProperty
+            Inherits System.ComponentModel.PropertyDescriptor
+
+            Public Sub New()
+                MyBase.New(VALUE, Nothing)
+            End Sub
+
+            Public Overrides Function GetValue(component As Object) As Object
+                Return If(IsDBNull(component), String.Empty, component)
+            End Function
+
+            Public Overrides ReadOnly Property ComponentType As Type = GetType(Object)
+            Public Overrides ReadOnly Property IsReadOnly As Boolean = True
+            Public Overrides ReadOnly Property PropertyType As Type = GetType(String)
+
+            Public Overrides Function CanResetValue(component As Object) As Boolean
+                Return False
+            End Function
+
+            Public Overrides Sub ResetValue(component As Object)
+            End Sub
+
+            Public Overrides Sub SetValue(component As Object, value As Object)
+            End Sub
+
+            Public Overrides Function ShouldSerializeValue(component As Object) As Boolean
+                Return False
+            End Function
+        End Class
+    End Class
 
     ''' <summary>
     ''' 申出者コンボ：ログイン担当者の申出者（値：法人番号、表示：法人番号＋法人名）

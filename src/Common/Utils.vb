@@ -29,13 +29,9 @@ Namespace Global.Common
             If String.IsNullOrEmpty(value) Then
                 Return True
             End If
-            Dim euc As Encoding = Encoding.GetEncoding("euc-jp", EncoderFallback.ExceptionFallback, DecoderFallback.ExceptionFallback)
-            Try
-                euc.GetBytes(value)
-                Return True
-            Catch ex As EncoderFallbackException
-                Return False
-            End Try
+            ' 変換できない文字は「?」等に置き換わるため、往復変換で元に戻るかで判定する
+            Dim euc As Encoding = Encoding.GetEncoding("euc-jp")
+            Return euc.GetString(euc.GetBytes(value)) = value
         End Function
 
         ''' <summary>半角文字チェック</summary>
