@@ -55,6 +55,11 @@ Public Class MG006Business
             dt = daclass.GetMoushidesyaInfoList()
         End Using
 
+        ' The constant 'False' AS [MOU_SELECT] comes back as text; the check box column is given a
+        ' Boolean column instead, since Mono's check box cell shows and toggles only Boolean values.
+        dt.Columns.Remove("MOU_SELECT")
+        dt.Columns.Add("MOU_SELECT", GetType(Boolean))
+
         For Each dr As DataRow In dt.Rows
             ' MOU_SELECT is preselected only when exactly one creator exists; with two or more,
             ' all start unselected.
