@@ -549,7 +549,7 @@ Public Class CM1
             If sanko.ToString.EndsWith("、") Then
                 sanko.Remove(sanko.Length - 1, 1)
             End If
-            worksheet.Range(SANKO).Value2 = sanko.ToString
+            worksheet.Range(Me.SANKO).Value2 = sanko.ToString
 
             retDate = ""
             If Not data3.Tables.Count <= 0 AndAlso Not data3.Tables(0).Rows.Count <= 0 Then

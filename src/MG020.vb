@@ -111,7 +111,7 @@ Public Class MG020
 
         ' Opens the generated file with its associated application, only after the report object
         ' has been disposed.
-        System.Diagnostics.Process.Start(fpath)
+        Common.Utils.OpenWithDefaultApplication(fpath)
         excelForm.Close()
 
     End Sub

@@ -238,6 +238,19 @@ Namespace Global.Common
             Return File.ReadAllBytes(path)
         End Function
 
+        ''' <summary>
+        ''' ファイルを既定のアプリケーションで開く（Windows の Process.Start(path) と同じ）。
+        ''' Mono の Process.Start(path) は実行形式でないファイルを開けない（xdg-open を試す前に
+        ''' 失敗する）ため、Windows 以外では xdg-open に渡す。
+        ''' </summary>
+        Public Shared Sub OpenWithDefaultApplication(path As String)
+            If Environment.OSVersion.Platform = PlatformID.Win32NT Then
+                Process.Start(path)
+            Else
+                Process.Start(New ProcessStartInfo("xdg-open", """" & path & """") With {.UseShellExecute = False})
+            End If
+        End Sub
+
         ''' <summary>半角文字（英数記号・カナ）を全角に変換する</summary>
         Public Function ConvertHalfwidthToFullwidth(value As String) As String
             If String.IsNullOrEmpty(value) Then

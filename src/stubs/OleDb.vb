@@ -289,6 +289,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Private Shared ReadOnly SqlDateText As New Regex("^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}$")
+        Private Shared ReadOnly DeclaredScale As New Regex("^(?:DEC|NUM)\w*\s*\(\s*\d+\s*,\s*(\d+)\s*\)")
 
         Private Shared Function ReadTable(reader As SqliteDataReader) As DataTable
             Dim n As Integer = reader.FieldCount
@@ -322,6 +323,9 @@ Namespace Global.System.Data.OleDb
             For Each raw In rows
                 For i As Integer = 0 To n - 1
                     raw(i) = ConvertValue(raw(i), types(i))
+                    ' Access gives a DECIMAL(p,s) value with its s decimals: 1234 in DECIMAL(8,3) reads 1234.000.
+                    Dim scale As Match = DeclaredScale.Match(declared(i))
+                    If scale.Success AndAlso TypeOf raw(i) Is Decimal Then raw(i) = Decimal.Parse(CDec(raw(i)).ToString("F" & scale.Groups(1).Value, CultureInfo.InvariantCulture), CultureInfo.InvariantCulture)
                 Next
                 table.Rows.Add(raw)
             Next
