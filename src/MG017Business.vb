@@ -804,9 +804,9 @@ Public Class MG017Business
     '年度ごとの最大受付番号を取得
     Private Function GetMAXUkeno(t1ModelList As List(Of T1Model)) As Dictionary(Of String, Integer)
         Dim ukenoList As New Dictionary(Of String, Integer)
-        Dim maxUkeno As Integer = 1
         For Each t1Model In t1ModelList
             If Not ukenoList.ContainsKey(t1Model.nendo) Then
+                Dim maxUkeno As Integer = 1
                 Dim maxModel As New MoshidesyoModel
                 maxModel.Nendo = t1Model.nendo
 

@@ -70,7 +70,7 @@ Module OfferModule
 
         objXmlDocument.Load(iniFilePath)
 
-        preInportFolder = objXmlDocument.SelectSingleNode(PRE_FOLDER_NODE).InnerXml
+        preInportFolder = objXmlDocument.SelectSingleNode(PRE_FOLDER_NODE).InnerText
 
         Return preInportFolder
     End Function
@@ -84,7 +84,7 @@ Module OfferModule
         ' When the settings file is missing, nothing is saved and no error is raised.
         If Directory.Exists(folderPath) AndAlso File.Exists(iniFilePath) Then
             objXmlDocument.Load(iniFilePath)
-            objXmlDocument.SelectSingleNode(PRE_FOLDER_NODE).InnerXml = value
+            objXmlDocument.SelectSingleNode(PRE_FOLDER_NODE).InnerText = value
             objXmlDocument.Save(iniFilePath)
         End If
     End Sub
