@@ -22,7 +22,7 @@ Partial Public Class MG008
                 End Using
                 ' The viewer is started only after the Using block has closed the file, so the
                 ' written bytes are complete when it opens.
-                System.Diagnostics.Process.Start(path)
+                Common.Utils.OpenWithDefaultApplication(path)
             Catch ex As Exception
                 Throw New BusinessException(util.GetMessage("MGE009"))
             End Try
@@ -198,7 +198,7 @@ Partial Public Class MG008
                 Using fs As New IO.FileStream(path, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
                     fs.Write(modelMG008.SubFileBynary, 0, modelMG008.SubFileBynary.Length)
                 End Using
-                System.Diagnostics.Process.Start(path)
+                Common.Utils.OpenWithDefaultApplication(path)
             Catch ex As Exception
                 Throw New BusinessException(util.GetMessage("MGE009"))
             End Try
@@ -284,7 +284,7 @@ Partial Public Class MG008
                 Using fs As New IO.FileStream(path, IO.FileMode.Create, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
                     fs.Write(modelMG008.YotoProofBynary, 0, modelMG008.YotoProofBynary.Length)
                 End Using
-                System.Diagnostics.Process.Start(path)
+                Common.Utils.OpenWithDefaultApplication(path)
             Catch ex As Exception
                 Throw New BusinessException(util.GetMessage("MGE009"))
             End Try

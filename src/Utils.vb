@@ -33,14 +33,14 @@ Public Class Utils
                 used.Add(no)
             End If
         Next
+        ' 最大値の次。9999を超えたら1から空いている番号（空きがなければ採番しない）
         Dim nextNo As Integer = If(used.Count = 0, 1, used.Max + 1)
         If nextNo > 9999 Then
             nextNo = Enumerable.Range(1, 9999).FirstOrDefault(Function(n) Not used.Contains(n))
-            If nextNo = 0 Then
-                Throw New Common.BusinessException(GetMessage("MGE024"))
-            End If
         End If
-        model.UkeNo = model.KaiCode & model.Nendo.Substring(model.Nendo.Length - 2) & nextNo.ToString("0000")
+        If nextNo > 0 Then
+            model.UkeNo = model.KaiCode & model.Nendo.Substring(model.Nendo.Length - 2) & nextNo.ToString("0000")
+        End If
     End Sub
 
     ''' <summary>

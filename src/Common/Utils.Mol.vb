@@ -266,8 +266,7 @@ Namespace Global.Common
 #Region "構造式(molファイル)"
 
         ''' <summary>
-        ''' 混合物チェックで使うメッセージID。
-        ''' 既存のIDに該当するものがないため暫定値（メッセージ定義への追加が必要）。
+        ''' 混合物チェックで使うメッセージID
         ''' </summary>
         Private Const MOL_BLEND_MESSAGE_ID As String = "MGE036"
 
@@ -360,9 +359,8 @@ Namespace Global.Common
         ''' 構造式(molファイル)と「高分子化合物の記載」「主成分を記載」「原料の記載」の整合性をチェックします。
         ''' molファイルが複数の独立した成分（結合でつながらない構造の集まり＝混合物）からなるのに、
         ''' 高分子化合物・主成分・原料の記載がすべて「無」の場合はエラーとします。
-        ''' イオンの組（電荷をもつ成分）は塩として合わせて1成分と数えます。
         ''' </summary>
-        ''' <param name="molFile">molファイルのパス（mol本文が渡された場合は本文として読む）</param>
+        ''' <param name="molFile">molファイルのパス（InputMolFile・CreateMolFile が TMP に作った写し）</param>
         ''' <param name="polymerExists">高分子化合物の記載 有</param>
         ''' <param name="polymerNone">高分子化合物の記載 無</param>
         ''' <param name="materialNone">原料の記載 無</param>
@@ -377,12 +375,7 @@ Namespace Global.Common
                 Return
             End If
 
-            Dim mol As MolStructure
-            If molFile.IndexOf(ControlChars.Lf) >= 0 Then
-                mol = MolParseText(molFile)
-            Else
-                mol = MolParse(File.ReadAllBytes(molFile))
-            End If
+            Dim mol As MolStructure = MolParse(File.ReadAllBytes(molFile))
             If mol Is Nothing Then
                 Return
             End If
@@ -722,7 +715,7 @@ Namespace Global.Common
         End Function
 
         ''' <summary>
-        ''' 結合でつながった成分の数を数えます。電荷をもつ成分（イオン）はまとめて1成分（塩）と数えます。
+        ''' 結合でつながった成分の数を数えます。
         ''' </summary>
         Private Shared Function MolCountComponents(ByVal mol As MolStructure) As Integer
             Dim count As Integer = mol.Atoms.Count
@@ -730,30 +723,16 @@ Namespace Global.Common
             For i As Integer = 0 To count - 1
                 parent(i) = i
             Next
+            Dim components As Integer = count
             For Each bond As MolBond In mol.Bonds
                 Dim r1 As Integer = MolFindRoot(parent, bond.Atom1)
                 Dim r2 As Integer = MolFindRoot(parent, bond.Atom2)
                 If r1 <> r2 Then
                     parent(r1) = r2
+                    components -= 1
                 End If
             Next
-            Dim charges As New Dictionary(Of Integer, Integer)
-            For i As Integer = 0 To count - 1
-                Dim root As Integer = MolFindRoot(parent, i)
-                Dim sum As Integer = 0
-                charges.TryGetValue(root, sum)
-                charges(root) = sum + mol.Atoms(i).Charge
-            Next
-            Dim neutral As Integer = 0
-            Dim ionic As Boolean = False
-            For Each sum As Integer In charges.Values
-                If sum = 0 Then
-                    neutral += 1
-                Else
-                    ionic = True
-                End If
-            Next
-            Return neutral + If(ionic, 1, 0)
+            Return components
         End Function
 
         Private Shared Function MolFindRoot(ByVal parent As Integer(), ByVal i As Integer) As Integer
