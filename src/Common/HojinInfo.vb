@@ -1,3 +1,8 @@
+' Stand-in: this class stands in for the online corporate-number (法人番号) lookup service
+' (法人インフォ), which cannot be reached from here. It checks the number's form the way the
+' service does (13 digits whose first digit is the check digit) and then looks the number up
+' in a small file of fictitious companies shipped with the program: mdb\HojinInfo.csv
+' (UTF-8, header row, columns 法人番号, 法人名, 住所, 役職, 代表者氏名).
 Imports System.Collections.Generic
 Imports System.IO
 Imports System.Text
@@ -19,13 +24,6 @@ Namespace Global.Common
         Public Property DaiShimei As String
     End Class
 
-    ' ------------------------------------------------------------------------------------------
-    ' Stand-in: this class stands in for the online corporate-number (法人番号) lookup service
-    ' (法人インフォ), which cannot be reached from here. It checks the number's form the way the
-    ' service does (13 digits whose first digit is the check digit) and then looks the number up
-    ' in a small file of fictitious companies shipped with the program: mdb\HojinInfo.csv
-    ' (UTF-8, header row, columns 法人番号, 法人名, 住所, 役職, 代表者氏名).
-    ' ------------------------------------------------------------------------------------------
     ''' <summary>
     ''' 法人番号から法人の情報を得る（法人インフォの代わり）
     ''' </summary>
