@@ -216,14 +216,14 @@ Partial Public Class MG011
             '保存
             Dim _fileStream As New FileStream(_filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
 
-            ' The stream is closed before Process.Start, so every byte is on disk before the
+            ' The stream is closed before the file is opened, so every byte is on disk before the
             ' associated viewer opens the file.
             Using (_fileStream)
                 _fileStream.Write(modelMG011.UragakiFile, 0, modelMG011.UragakiFile.Length)
             End Using
 
             'ファイルを開く
-            Process.Start(_filePath)
+            Common.Utils.OpenWithDefaultApplication(_filePath)
 
         Catch _ex As Exception
             ' Any failure in writing or opening, including a Nothing byte array, reaches the user
@@ -255,7 +255,7 @@ Partial Public Class MG011
             End Using
 
             'ファイルを開く
-            Process.Start(_filePath)
+            Common.Utils.OpenWithDefaultApplication(_filePath)
 
         Catch _ex As Exception
             Throw New BusinessException(util.GetMessage("MGE009"))
@@ -285,7 +285,7 @@ Partial Public Class MG011
             End Using
 
             'ファイルを開く
-            Process.Start(_filePath)
+            Common.Utils.OpenWithDefaultApplication(_filePath)
 
         Catch _ex As Exception
             Throw New BusinessException(util.GetMessage("MGE009"))
@@ -522,7 +522,8 @@ Partial Public Class MG011
 
         '項目制御
         'モデルに保持している構造式ファイルが取得できた場合、全体ビュー（詳細画面参照）を操作可能にする
-        If modelMG011.MolFileBynary IsNot Nothing Then
+        ' MolFile = String.Empty leaves an empty array (not Nothing) when no mol file is stored.
+        If modelMG011.MolFileBynary IsNot Nothing AndAlso modelMG011.MolFileBynary.Length > 0 Then
             ALL_VIEW_BTN.Enabled = True
         End If
 

@@ -44,7 +44,6 @@ Partial Public Class MG013
     Private Property _firstFlg As Boolean
 
     ''' <summary>
-    ''' This handler has no Handles clause, so it runs only where it is attached with AddHandler.
     ''' Like every handler here, it goes through DoProc with its own name taken by reflection, so
     ''' renaming a handler changes the name DoProc receives.
     ''' </summary>

@@ -64,10 +64,9 @@ Partial Public Class MG013
                 Using fileStream As New FileStream(path, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                     fileStream.Write(Me.modelMG013.UragakiFile, 0, Me.modelMG013.UragakiFile.Length)
                 End Using
-                ' Process.Start opens the saved file with the application Windows associates with
-                ' PDF. Because it sits inside the Try, a failure to open is reported the same way
-                ' as a failure to write.
-                System.Diagnostics.Process.Start(path)
+                ' The saved file opens with the application associated with PDF. Because it sits
+                ' inside the Try, a failure to open is reported the same way as a failure to write.
+                Common.Utils.OpenWithDefaultApplication(path)
             Catch ex As Exception
                 ' Every failure here surfaces as the MGE009 business error, and the original
                 ' exception is not passed on.
@@ -128,7 +127,7 @@ Partial Public Class MG013
                 Using fileStream As New FileStream(path, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                     fileStream.Write(Me.modelMG013.YotoProofBynary, 0, Me.modelMG013.YotoProofBynary.Length)
                 End Using
-                System.Diagnostics.Process.Start(path)
+                Common.Utils.OpenWithDefaultApplication(path)
             Catch ex As Exception
                 Throw New BusinessException(util.GetMessage("MGE009"))
             End Try
@@ -393,7 +392,7 @@ Partial Public Class MG013
                 Using fileStream As New FileStream(path, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                     fileStream.Write(Me.modelMG013.SubFileBynary, 0, Me.modelMG013.SubFileBynary.Length)
                 End Using
-                System.Diagnostics.Process.Start(path)
+                Common.Utils.OpenWithDefaultApplication(path)
             Catch ex As Exception
                 Throw New BusinessException(util.GetMessage("MGE009"))
             End Try

@@ -96,7 +96,10 @@ Public Class MG014Business
 
                         ' The application number is read from the row's own cell, so grid sort
                         ' order does not affect which records are deleted.
-                        MGO2da.DeleteMoshide(model, dgvr.Cells(moshideNoColumn).Value.ToString())
+                        ' The year-month is the row's own (M_NENGETSU): after a search by year only the
+                        ' search model has no month.
+                        MGO2da.DeleteMoshide(New MG014Model With {.Nengetsu = dgvr.Cells("M_NENGETSU").Value.ToString(), .KaiCode = model.KaiCode},
+                                             dgvr.Cells(moshideNoColumn).Value.ToString())
 
                     End If
                 Next
