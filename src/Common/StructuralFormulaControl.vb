@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Drawing
-Imports System.Text
 Imports System.Windows.Forms
 
 Namespace Global.Common
@@ -17,11 +16,9 @@ Namespace Global.Common
     Public Class StructuralFormulaControl
         Inherits UserControl
 
-        Private Const KOZO_CODE_LENGTH As Integer = 24
         Private Const CELL_WIDTH As Integer = 66
         Private Const ROW_HEIGHT As Integer = 72
         Private Const LABEL_HEIGHT As Integer = 40
-        Private Const BOX_WIDTH As Integer = 22
         Private Const BOX_GAP As Integer = 2
         Private Const YOTO_LEFT As Integer = 679
         Private Const YOTO1_WIDTH As Integer = 76
@@ -35,31 +32,23 @@ Namespace Global.Common
         Private Shared ReadOnly KOZO_DIGITS As Integer() = {1, 2, 1, 2, 2, 1, 1, 1, 1, 2, 1, 2, 1, 1, 1, 1, 1, 1, 1}
         Private Const KOZO_FIRST_ROW_ITEMS As Integer = 9
 
-        Private ReadOnly _kozoBoxes(KOZO_CODE_LENGTH - 1) As TextBox
-        Private ReadOnly _yotoBoxes(2) As TextBox
+        Private ReadOnly _kozoBoxes As New CharBoxes("KOZOCODE", spaceIsEmpty:=True, moveNext:=False)
+        Private ReadOnly _yotoBoxes As New CharBoxes("YOTOCODE", spaceIsEmpty:=True, moveNext:=False)
         Private _allReadOnly As Boolean
 
         Public Sub New()
             Me.SuspendLayout()
 
             '構造コード欄
-            Dim boxIndex As Integer = 0
             For i As Integer = 0 To KOZO_ITEMS.Length - 1
                 Dim row As Integer = If(i < KOZO_FIRST_ROW_ITEMS, 0, 1)
                 Dim col As Integer = If(i < KOZO_FIRST_ROW_ITEMS, i, i - KOZO_FIRST_ROW_ITEMS)
-                Dim boxes As TextBox() = AddItem(KOZO_ITEMS(i), KOZO_DIGITS(i), col * CELL_WIDTH, row * ROW_HEIGHT, CELL_WIDTH, "KOZOCODE", boxIndex)
-                For Each box As TextBox In boxes
-                    _kozoBoxes(boxIndex) = box
-                    boxIndex += 1
-                Next
+                AddItem(KOZO_ITEMS(i), KOZO_DIGITS(i), col * CELL_WIDTH, row * ROW_HEIGHT, CELL_WIDTH, _kozoBoxes)
             Next
 
             '用途コード欄
-            Dim yoto1 As TextBox() = AddItem("中間物の有無", 1, YOTO_LEFT, 0, YOTO1_WIDTH, "YOTOCODE", 0)
-            Dim yoto23 As TextBox() = AddItem("用途番号", 2, YOTO_LEFT + YOTO1_WIDTH, 0, YOTO23_WIDTH, "YOTOCODE", 1)
-            _yotoBoxes(0) = yoto1(0)
-            _yotoBoxes(1) = yoto23(0)
-            _yotoBoxes(2) = yoto23(1)
+            AddItem("中間物の有無", 1, YOTO_LEFT, 0, YOTO1_WIDTH, _yotoBoxes)
+            AddItem("用途番号", 2, YOTO_LEFT + YOTO1_WIDTH, 0, YOTO23_WIDTH, _yotoBoxes)
 
             Me.Name = "StructuralFormulaControl"
             Me.Size = New Size(YOTO_LEFT + YOTO1_WIDTH + YOTO23_WIDTH, 2 * ROW_HEIGHT + 8)
@@ -69,8 +58,8 @@ Namespace Global.Common
         ''' <summary>
         ''' 見出しと1文字ずつのテキストボックスを1項目分置く
         ''' </summary>
-        Private Function AddItem(caption As String, digits As Integer, left As Integer, top As Integer, width As Integer,
-                                 boxNamePrefix As String, firstIndex As Integer) As TextBox()
+        Private Sub AddItem(caption As String, digits As Integer, left As Integer, top As Integer, width As Integer,
+                            boxes As CharBoxes)
             Dim lbl As New Label()
             lbl.Text = caption
             lbl.Font = New Font("MS UI Gothic", 9.0!)
@@ -79,24 +68,10 @@ Namespace Global.Common
             lbl.Size = New Size(width - 2, LABEL_HEIGHT)
             Me.Controls.Add(lbl)
 
-            Dim boxes(digits - 1) As TextBox
-            Dim boxesWidth As Integer = digits * BOX_WIDTH + (digits - 1) * BOX_GAP
+            Dim boxesWidth As Integer = digits * CharBoxes.BOX_WIDTH + (digits - 1) * BOX_GAP
             Dim boxLeft As Integer = left + (width - 2 - boxesWidth) \ 2
-            For d As Integer = 0 To digits - 1
-                Dim box As New TextBox()
-                box.Name = boxNamePrefix & (firstIndex + d + 1).ToString()
-                box.MaxLength = 1
-                box.TextAlign = HorizontalAlignment.Center
-                box.ImeMode = ImeMode.Disable
-                box.Font = New Font("MS UI Gothic", 11.0!)
-                box.Location = New Point(boxLeft + d * (BOX_WIDTH + BOX_GAP), top + LABEL_HEIGHT + 2)
-                box.Size = New Size(BOX_WIDTH, 22)
-                box.TabIndex = Me.Controls.Count
-                Me.Controls.Add(box)
-                boxes(d) = box
-            Next
-            Return boxes
-        End Function
+            boxes.AddRow(Me, digits, boxLeft, top + LABEL_HEIGHT + 2, BOX_GAP)
+        End Sub
 
         ''' <summary>
         ''' 構造コード全体（24文字。空の桁は半角スペース）
@@ -104,25 +79,11 @@ Namespace Global.Common
         <Category("構造コード")>
         Public Property KozoCode As String
             Get
-                Dim sb As New StringBuilder(KOZO_CODE_LENGTH)
-                For Each box As TextBox In _kozoBoxes
-                    If box.TextLength = 0 Then
-                        sb.Append(" "c)
-                    Else
-                        sb.Append(box.Text.Substring(0, 1))
-                    End If
-                Next
-                Return sb.ToString()
+                Return _kozoBoxes.JoinText()
             End Get
             Set(value As String)
                 ' 25文字目以降は捨て、足りない桁とスペースの桁は空にする
-                For i As Integer = 0 To KOZO_CODE_LENGTH - 1
-                    If value IsNot Nothing AndAlso i < value.Length Then
-                        SetBox(_kozoBoxes(i), value.Substring(i, 1))
-                    Else
-                        SetBox(_kozoBoxes(i), String.Empty)
-                    End If
-                Next
+                _kozoBoxes.SplitText(value)
             End Set
         End Property
 
@@ -132,7 +93,7 @@ Namespace Global.Common
                 Return _kozoBoxes(0).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(0), value)
+                _kozoBoxes.SetText(0, value)
             End Set
         End Property
 
@@ -142,7 +103,7 @@ Namespace Global.Common
                 Return _kozoBoxes(1).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(1), value)
+                _kozoBoxes.SetText(1, value)
             End Set
         End Property
 
@@ -152,7 +113,7 @@ Namespace Global.Common
                 Return _kozoBoxes(2).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(2), value)
+                _kozoBoxes.SetText(2, value)
             End Set
         End Property
 
@@ -162,7 +123,7 @@ Namespace Global.Common
                 Return _kozoBoxes(3).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(3), value)
+                _kozoBoxes.SetText(3, value)
             End Set
         End Property
 
@@ -172,7 +133,7 @@ Namespace Global.Common
                 Return _kozoBoxes(4).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(4), value)
+                _kozoBoxes.SetText(4, value)
             End Set
         End Property
 
@@ -182,7 +143,7 @@ Namespace Global.Common
                 Return _kozoBoxes(5).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(5), value)
+                _kozoBoxes.SetText(5, value)
             End Set
         End Property
 
@@ -192,7 +153,7 @@ Namespace Global.Common
                 Return _kozoBoxes(6).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(6), value)
+                _kozoBoxes.SetText(6, value)
             End Set
         End Property
 
@@ -202,7 +163,7 @@ Namespace Global.Common
                 Return _kozoBoxes(7).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(7), value)
+                _kozoBoxes.SetText(7, value)
             End Set
         End Property
 
@@ -212,7 +173,7 @@ Namespace Global.Common
                 Return _kozoBoxes(8).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(8), value)
+                _kozoBoxes.SetText(8, value)
             End Set
         End Property
 
@@ -222,7 +183,7 @@ Namespace Global.Common
                 Return _kozoBoxes(9).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(9), value)
+                _kozoBoxes.SetText(9, value)
             End Set
         End Property
 
@@ -232,7 +193,7 @@ Namespace Global.Common
                 Return _kozoBoxes(10).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(10), value)
+                _kozoBoxes.SetText(10, value)
             End Set
         End Property
 
@@ -242,7 +203,7 @@ Namespace Global.Common
                 Return _kozoBoxes(11).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(11), value)
+                _kozoBoxes.SetText(11, value)
             End Set
         End Property
 
@@ -252,7 +213,7 @@ Namespace Global.Common
                 Return _kozoBoxes(12).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(12), value)
+                _kozoBoxes.SetText(12, value)
             End Set
         End Property
 
@@ -262,7 +223,7 @@ Namespace Global.Common
                 Return _kozoBoxes(13).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(13), value)
+                _kozoBoxes.SetText(13, value)
             End Set
         End Property
 
@@ -272,7 +233,7 @@ Namespace Global.Common
                 Return _kozoBoxes(14).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(14), value)
+                _kozoBoxes.SetText(14, value)
             End Set
         End Property
 
@@ -282,7 +243,7 @@ Namespace Global.Common
                 Return _kozoBoxes(15).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(15), value)
+                _kozoBoxes.SetText(15, value)
             End Set
         End Property
 
@@ -292,7 +253,7 @@ Namespace Global.Common
                 Return _kozoBoxes(16).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(16), value)
+                _kozoBoxes.SetText(16, value)
             End Set
         End Property
 
@@ -302,7 +263,7 @@ Namespace Global.Common
                 Return _kozoBoxes(17).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(17), value)
+                _kozoBoxes.SetText(17, value)
             End Set
         End Property
 
@@ -312,7 +273,7 @@ Namespace Global.Common
                 Return _kozoBoxes(18).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(18), value)
+                _kozoBoxes.SetText(18, value)
             End Set
         End Property
 
@@ -322,7 +283,7 @@ Namespace Global.Common
                 Return _kozoBoxes(19).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(19), value)
+                _kozoBoxes.SetText(19, value)
             End Set
         End Property
 
@@ -332,7 +293,7 @@ Namespace Global.Common
                 Return _kozoBoxes(20).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(20), value)
+                _kozoBoxes.SetText(20, value)
             End Set
         End Property
 
@@ -342,7 +303,7 @@ Namespace Global.Common
                 Return _kozoBoxes(21).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(21), value)
+                _kozoBoxes.SetText(21, value)
             End Set
         End Property
 
@@ -352,7 +313,7 @@ Namespace Global.Common
                 Return _kozoBoxes(22).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(22), value)
+                _kozoBoxes.SetText(22, value)
             End Set
         End Property
 
@@ -362,7 +323,7 @@ Namespace Global.Common
                 Return _kozoBoxes(23).Text
             End Get
             Set(value As String)
-                SetBox(_kozoBoxes(23), value)
+                _kozoBoxes.SetText(23, value)
             End Set
         End Property
 
@@ -373,7 +334,7 @@ Namespace Global.Common
                 Return _yotoBoxes(0).Text
             End Get
             Set(value As String)
-                SetBox(_yotoBoxes(0), value)
+                _yotoBoxes.SetText(0, value)
             End Set
         End Property
 
@@ -384,7 +345,7 @@ Namespace Global.Common
                 Return _yotoBoxes(1).Text
             End Get
             Set(value As String)
-                SetBox(_yotoBoxes(1), value)
+                _yotoBoxes.SetText(1, value)
             End Set
         End Property
 
@@ -395,7 +356,7 @@ Namespace Global.Common
                 Return _yotoBoxes(2).Text
             End Get
             Set(value As String)
-                SetBox(_yotoBoxes(2), value)
+                _yotoBoxes.SetText(2, value)
             End Set
         End Property
 
@@ -429,17 +390,6 @@ Namespace Global.Common
                 box.TabStop = Me.TabStop
             Next
             MyBase.OnTabStopChanged(e)
-        End Sub
-
-        ''' <summary>
-        ''' 1文字をテキストボックスに設定する。Nothingとスペースは空、2文字以上は先頭の1文字にする。
-        ''' </summary>
-        Private Shared Sub SetBox(box As TextBox, value As String)
-            If String.IsNullOrEmpty(value) OrElse value.Substring(0, 1) = " " Then
-                box.Text = String.Empty
-            Else
-                box.Text = value.Substring(0, 1)
-            End If
         End Sub
 
     End Class
