@@ -59,7 +59,6 @@ Namespace Global.Common
     ''' </summary>
     Public Module OfferHeaderModule
 
-
         Public Sub setGamen(gamenId As String)
             OfferHeader.GamenId = gamenId
         End Sub
