@@ -4,7 +4,6 @@ Namespace Global.Common
 
     ''' <summary>
     ''' 画面の基底フォーム。イベント処理はDoProcを通して実行し、例外をここでまとめて扱う。
-    ''' ヘッダ情報（画面ID・申出者・処理年月・担当者）はタイトルバーに表示する。
     ''' </summary>
     Public Class OfferBaseForm
         Inherits Form
@@ -14,32 +13,23 @@ Namespace Global.Common
         ''' <summary>ヘッダ2段目（申出者・処理年月）を表示するか</summary>
         Public Property Header2Visible As Boolean = True
 
-        Private _title As String
-
-        Protected Overrides Sub OnLoad(e As EventArgs)
-            _title = Me.Text
-            ShowHeader()
-            MyBase.OnLoad(e)
-        End Sub
-
         ''' <summary>
-        ''' タイトルバーにヘッダ情報を表示する
+        ''' 画面上部の帯にヘッダ（前画面・担当者、申出者・処理年月）を表示する。中画面・大画面が使う。
         ''' </summary>
-        Private Sub ShowHeader()
-            Dim header As New System.Text.StringBuilder(_title)
+        Protected Sub AddHeader()
+            Dim header As New System.Text.StringBuilder(Me.Name)
             If Not String.IsNullOrEmpty(OfferHeader.GamenId) Then
-                header.Append("  [").Append(OfferHeader.GamenId).Append("]")
-            End If
-            If Header2Visible AndAlso Not String.IsNullOrEmpty(OfferHeader.HojinName) Then
-                header.Append("  申出者：").Append(OfferHeader.HojinName)
-            End If
-            If Header2Visible AndAlso Not String.IsNullOrEmpty(OfferHeader.Year) Then
-                header.Append("  処理年月：").Append(OfferHeader.Year).Append("年").Append(OfferHeader.Month).Append("月")
+                header.Append("　（前画面：").Append(OfferHeader.GamenId).Append("）")
             End If
             If Not String.IsNullOrEmpty(OfferHeader.TantoName) Then
-                header.Append("  担当者：").Append(OfferHeader.TantoName)
+                header.Append("　担当者：").Append(OfferHeader.TantoCode).Append("　").Append(OfferHeader.TantoName)
             End If
-            Me.Text = header.ToString()
+            If Header2Visible Then
+                header.AppendLine().Append("申出者：").Append(OfferHeader.HojinName)
+                header.Append("　処理年月：").Append(OfferHeader.Year).Append("年").Append(OfferHeader.Month).Append("月")
+            End If
+            Controls.Add(New Label With {.Text = header.ToString, .Location = New System.Drawing.Point(12, 8),
+                                         .Size = New System.Drawing.Size(ClientSize.Width - 24, 40)})
         End Sub
 
         ''' <summary>
@@ -64,14 +54,20 @@ Namespace Global.Common
     End Class
 
     ''' <summary>
-    ''' 中画面の基底フォーム
+    ''' 中画面の基底フォーム（上部にヘッダ）
     ''' </summary>
     Public Class OfferBaseMiddleForm
         Inherits OfferBaseForm
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            AddHeader()
+            MyBase.OnLoad(e)
+        End Sub
+
     End Class
 
     ''' <summary>
-    ''' 大画面の基底フォーム。一覧のセル描画・セル操作のDoProcとフッタメッセージを持つ。
+    ''' 大画面の基底フォーム（上部にヘッダ）。一覧のセル描画・セル操作のDoProcとフッタメッセージを持つ。
     ''' </summary>
     Public Class OfferBaseLargeForm
         Inherits OfferBaseForm
@@ -80,6 +76,11 @@ Namespace Global.Common
         Public Delegate Sub ProcDataGridViewCellDelegate(sender As Object, e As DataGridViewCellEventArgs)
 
         Private footer As New Label With {.Dock = DockStyle.Bottom, .Height = 20, .TextAlign = System.Drawing.ContentAlignment.MiddleLeft}
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            AddHeader()
+            MyBase.OnLoad(e)
+        End Sub
 
         Protected Overloads Sub DoProc(proc As ProcDataGridViewCellPaintingDelegate, sender As Object, e As DataGridViewCellPaintingEventArgs, methodName As String)
             Run(Sub() proc(sender, e), methodName)
