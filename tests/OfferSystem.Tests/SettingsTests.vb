@@ -140,12 +140,8 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub ExportZipImportsBackIntoAnEmptyDatabase()
-        Call New SettingFiles().Import()
-        AddApplication(SettingFiles.HojinNo, "00010001", Nothing, Constants.KBN_05_UNSENT)
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "out_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        Dim model As New MG007Model With {.Folder = folder, .ChbMouData = True}
-        Call New MG007Business().OutputInitialData(model)
+        Dim model As MG007Model = Export(True)
+        Dim folder As String = model.Folder
         Assert.Equal(6, model.OutputFileCount)
 
         Dim zip As String = Directory.GetFiles(folder).Single()
@@ -241,12 +237,8 @@ Public Class SettingsTests
 
     <Fact>
     Public Sub ExportWithoutApplicationDataHoldsOnlyTheThreeMasters()
-        Call New SettingFiles().Import()
-        AddApplication(SettingFiles.HojinNo, "00010001", Nothing, Constants.KBN_05_UNSENT)
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "out_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(folder)
-        Dim model As New MG007Model With {.Folder = folder, .ChbMouData = False}
-        Call New MG007Business().OutputInitialData(model)
+        Dim model As MG007Model = Export(False)
+        Dim folder As String = model.Folder
         Assert.Equal(3, model.OutputFileCount)
         Assert.Equal(5, model.OutputCount)
         Using archive As ZipArchive = ZipFile.OpenRead(Directory.GetFiles(folder).Single())
@@ -259,6 +251,17 @@ Public Class SettingsTests
         Assert.False(Directory.Exists(Path.Combine(Application.StartupPath, "TMP")))
         Directory.Delete(folder, True)
     End Sub
+
+    ''' <summary>MG007's 実行 on imported settings with one application, into a new folder.</summary>
+    Private Function Export(withApplications As Boolean) As MG007Model
+        Call New SettingFiles().Import()
+        AddApplication(SettingFiles.HojinNo, "00010001", Nothing, Constants.KBN_05_UNSENT)
+        Dim model As New MG007Model With {.Folder = Path.Combine(Path.GetTempPath(), "out_" & Guid.NewGuid().ToString("N")),
+                                          .ChbMouData = withApplications}
+        Directory.CreateDirectory(model.Folder)
+        Call New MG007Business().OutputInitialData(model)
+        Return model
+    End Function
 
     Private Shared Function Scalar2(d As TestDb, sql As String) As Object
         Return New DBAccess(d.Path).ExecQuery(sql).Tables(0).Rows(0)(0)
