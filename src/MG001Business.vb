@@ -317,6 +317,7 @@ Public Class MG001Business
             model.processno = setValue(exModel.processno)
             model.version = setValue(exModel.version)
             model.subfile = setValueBinaryForFile(exModel.subImagePath)
+            model.yotoaddUkeno = setValue(exModel.yotoaddUkeno)
             model.yotoproof = setValueBinaryForFile(exModel.yotoImagePath)
             result.Add(model)
         Next

@@ -3,6 +3,8 @@
 # current folder: joins the PDFs named by its arguments, in order, into the last argument, with
 # pdfunite (Debian poppler-utils). The output may also be one of the inputs (the callers pass
 # print.pdf back in together with the next files); it is replaced only when the merge succeeds.
+# pdfunite refuses encrypted files, also those that open without a password and only restrict
+# printing or editing, so each of those is first rewritten without encryption by pdftocairo.
 set -euo pipefail
 
 if [ "$#" -lt 2 ]; then
@@ -23,7 +25,14 @@ done
 outdir="$(dirname -- "$out")"
 mkdir -p -- "$outdir"
 tmp="$outdir/.pdfBox.$$.pdf"
-trap 'rm -f -- "$tmp"' EXIT
+trap 'rm -f -- "$outdir"/.pdfBox.$$.*' EXIT
+
+for i in "${!inputs[@]}"; do
+    if pdfinfo -- "${inputs[$i]}" 2>/dev/null | grep '^Encrypted: *yes' >/dev/null; then
+        pdftocairo -pdf -- "${inputs[$i]}" "$outdir/.pdfBox.$$.$i.pdf"
+        inputs[$i]="$outdir/.pdfBox.$$.$i.pdf"
+    fi
+done
 
 if [ "${#inputs[@]}" -eq 1 ]; then
     cp -- "${inputs[0]}" "$tmp"
@@ -31,4 +40,3 @@ else
     pdfunite "${inputs[@]}" "$tmp"
 fi
 mv -f -- "$tmp" "$out"
-trap - EXIT

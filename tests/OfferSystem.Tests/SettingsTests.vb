@@ -50,8 +50,8 @@ Public Class SettingsTests
         Using bmp As New Bitmap(4, 4)
             bmp.Save(png, Imaging.ImageFormat.Png)
         End Using
-        Exec("INSERT INTO T1_MOSHIDESYO (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, TANTOCODE, SYANAINO, UKENO, SOSHINFLG, DELFLG, KOUZOFILE, URAGAKI) " &
-             "VALUES ('202604', @P0, @P1, @P2, '0001', 'S001', @P3, @P4, @P5, @P6, @P7)",
+        Exec("INSERT INTO T1_MOSHIDESYO (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, TANTOCODE, SYANAINO, UKENO, SOSHINFLG, DELFLG, KOUZOFILE, URAGAKI, YOTOADD_UKENO) " &
+             "VALUES ('202604', @P0, @P1, @P2, '0001', 'S001', @P3, @P4, @P5, @P6, @P7, '1111111111111250007')",
              moshideno, no, Constants.KBN_11_TEISEISAN, ukeno, soshinflg, Constants.KBN_07_NOT_DELETE, png.ToArray, Encoding.ASCII.GetBytes("%PDF-1.4 test"))
         Exec("INSERT INTO T7_MOSHIDESEIBUN (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, RNBN, KASHINNAME) VALUES ('202604', @P0, @P1, @P2, 1, '成分')",
              moshideno, no, Constants.KBN_11_TEISEISAN)
@@ -161,6 +161,7 @@ Public Class SettingsTests
             files.Import()
             Call New MG001Business().DoLogin("0001", "pass1")
             Assert.Equal(1L, Scalar2(empty, "SELECT COUNT(*) FROM T1_MOSHIDESYO WHERE LENGTH(URAGAKI) > 0"))
+            Assert.Equal("1111111111111250007", Scalar2(empty, "SELECT YOTOADD_UKENO FROM T1_MOSHIDESYO"))
             Assert.Equal(1L, Scalar2(empty, "SELECT COUNT(*) FROM T8_MOSHIDEYOTO"))
         End Using
         OfferModule.accessDbPath = db.Path
