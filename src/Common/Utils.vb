@@ -39,6 +39,21 @@ Namespace Global.Common
             Return String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[\x20-\x7E]+$")
         End Function
 
+        ''' <summary>半角英数字チェック</summary>
+        Private Function CheckEngString(value As String) As Boolean
+            Return String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[0-9A-Za-z]+$")
+        End Function
+
+        ''' <summary>電話番号・郵便番号（半角数字とハイフン）チェック</summary>
+        Private Function CheckTelString(value As String) As Boolean
+            Return String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[0-9]+(-[0-9]+)*$")
+        End Function
+
+        ''' <summary>固定桁数チェック</summary>
+        Private Function CheckDigitFixed(value As String, digit As Integer) As Boolean
+            Return String.IsNullOrEmpty(value) OrElse value.Length = digit
+        End Function
+
         ''' <summary>桁数（最大）チェック</summary>
         Public Function CheckDigitString(value As String, digit As Integer) As Boolean
             Return String.IsNullOrEmpty(value) OrElse value.Length <= digit
@@ -66,9 +81,8 @@ Namespace Global.Common
             Return Report(Not String.IsNullOrEmpty(value), sb, "MGE001", itemName)
         End Function
 
-        ''' <summary>半角英数字チェック</summary>
         Public Function CheckEngString(value As String, itemName As String, sb As StringBuilder) As Boolean
-            Return Report(String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[0-9A-Za-z]+$"), sb, "MGE003", itemName)
+            Return Report(CheckEngString(value), sb, "MGE003", itemName)
         End Function
 
         Public Function CheckNumber(value As String, itemName As String, sb As StringBuilder) As Boolean
@@ -84,18 +98,16 @@ Namespace Global.Common
             Return Report(String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[0-9A-Za-z._+-]+@[0-9A-Za-z-]+(\.[0-9A-Za-z-]+)+$"), sb, "MGE017", itemName)
         End Function
 
-        ''' <summary>電話番号・郵便番号（半角数字とハイフン）チェック</summary>
         Public Function CheckTelString(value As String, itemName As String, sb As StringBuilder) As Boolean
-            Return Report(String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[0-9]+(-[0-9]+)*$"), sb, "MGE015", itemName)
+            Return Report(CheckTelString(value), sb, "MGE015", itemName)
         End Function
 
         Public Function CheckConvUnicodeToEuc(value As String, itemName As String, sb As StringBuilder) As Boolean
             Return Report(CheckConvUnicodeToEuc(value), sb, "MGE010", itemName)
         End Function
 
-        ''' <summary>固定桁数チェック</summary>
         Public Function CheckDigitFixed(value As String, digit As Integer, itemName As String, sb As StringBuilder) As Boolean
-            Return Report(String.IsNullOrEmpty(value) OrElse value.Length = digit, sb, "MGE014", itemName, digit.ToString)
+            Return Report(CheckDigitFixed(value, digit), sb, "MGE014", itemName, digit.ToString)
         End Function
 
         Public Function CheckDigitDec(value As String, intDigit As Integer, decDigit As Integer, itemName As String, sb As StringBuilder) As Boolean
@@ -144,11 +156,11 @@ Namespace Global.Common
         End Function
 
         Public Function FileCheckEngString(value As String, itemName As String, lineNo As Integer, fileName As String, sb As StringBuilder) As Boolean
-            Return FileReport(String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[0-9A-Za-z]+$"), sb, "MFE003", lineNo, fileName, itemName)
+            Return FileReport(CheckEngString(value), sb, "MFE003", lineNo, fileName, itemName)
         End Function
 
         Public Function FileCheckTelString(value As String, itemName As String, lineNo As Integer, fileName As String, sb As StringBuilder) As Boolean
-            Return FileReport(String.IsNullOrEmpty(value) OrElse Regex.IsMatch(value, "^[0-9]+(-[0-9]+)*$"), sb, "MFE004", lineNo, fileName, itemName)
+            Return FileReport(CheckTelString(value), sb, "MFE004", lineNo, fileName, itemName)
         End Function
 
         Public Function FileCheckDigit(value As String, digit As Integer, itemName As String, lineNo As Integer, fileName As String, sb As StringBuilder) As Boolean
@@ -160,7 +172,7 @@ Namespace Global.Common
         End Function
 
         Public Function FileCheckDigitFixed(value As String, digit As Integer, itemName As String, lineNo As Integer, fileName As String, sb As StringBuilder) As Boolean
-            Return FileReport(String.IsNullOrEmpty(value) OrElse value.Length = digit, sb, "MFE015", lineNo, fileName, itemName, digit.ToString)
+            Return FileReport(CheckDigitFixed(value, digit), sb, "MFE015", lineNo, fileName, itemName, digit.ToString)
         End Function
 
         Public Function FileCheckValueRange(value As String, minValue As Integer, maxValue As Integer, itemName As String, lineNo As Integer, fileName As String, sb As StringBuilder) As Boolean
