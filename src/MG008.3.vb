@@ -17,7 +17,6 @@ Partial Public Class MG008
     Private Property _zenKaiCode As String
     Private Property _kind As String
 
-
     ''' <summary>
     ''' True only while the Load handler is running.
     ''' </summary>
