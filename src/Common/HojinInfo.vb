@@ -3,7 +3,6 @@
 ' service does (13 digits whose first digit is the check digit) and then looks the number up
 ' in a small file of fictitious companies shipped with the program: mdb\HojinInfo.csv
 ' (UTF-8, header row, columns 法人番号, 法人名, 住所, 役職, 代表者氏名).
-Imports System.Collections.Generic
 Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
@@ -106,56 +105,18 @@ Namespace Global.Common
                 Throw New FileNotFoundException("法人情報ファイルが見つかりません。", filePath)
             End If
 
-            Dim isHeader As Boolean = True
-            For Each line As String In File.ReadAllLines(filePath, Encoding.UTF8)
-                If isHeader Then
-                    isHeader = False
-                    Continue For
-                End If
-                If line.Trim().Length = 0 Then
-                    Continue For
-                End If
-                Dim fields As List(Of String) = SplitCsvLine(line)
-                If fields.Count >= 5 AndAlso fields(0).Trim() = hojinNo Then
-                    Return fields.ToArray()
-                End If
-            Next
-            Return Nothing
-        End Function
-
-        ''' <summary>
-        ''' CSVの1行を項目に分ける（"で囲んだ項目と""のエスケープに対応）
-        ''' </summary>
-        Private Shared Function SplitCsvLine(line As String) As List(Of String)
-            Dim fields As New List(Of String)
-            Dim sb As New StringBuilder()
-            Dim inQuotes As Boolean = False
-            Dim i As Integer = 0
-            While i < line.Length
-                Dim c As Char = line(i)
-                If inQuotes Then
-                    If c = """"c Then
-                        If i + 1 < line.Length AndAlso line(i + 1) = """"c Then
-                            sb.Append(""""c)
-                            i += 1
-                        Else
-                            inQuotes = False
-                        End If
-                    Else
-                        sb.Append(c)
+            Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(filePath, Encoding.UTF8)
+                parser.SetDelimiters(",")
+                parser.TrimWhiteSpace = False
+                parser.ReadLine() ' 見出し行
+                While Not parser.EndOfData
+                    Dim fields As String() = parser.ReadFields()
+                    If fields.Length >= 5 AndAlso fields(0).Trim() = hojinNo Then
+                        Return fields
                     End If
-                ElseIf c = """"c Then
-                    inQuotes = True
-                ElseIf c = ","c Then
-                    fields.Add(sb.ToString())
-                    sb.Clear()
-                Else
-                    sb.Append(c)
-                End If
-                i += 1
-            End While
-            fields.Add(sb.ToString())
-            Return fields
+                End While
+            End Using
+            Return Nothing
         End Function
 
     End Class
