@@ -313,21 +313,13 @@ Namespace Global.ExcelStandIn
         ''' <summary>Width of the whole range in points (a merged area only when addressed whole).</summary>
         Public ReadOnly Property Width As Double
             Get
-                Dim px As Integer = 0
-                For c As Integer = _cells.Start.Column To _cells.End.Column
-                    px += _sheet.ColumnPixels(c)
-                Next
-                Return px * 0.75
+                Return (_sheet.LeftPixels(_cells.End.Column + 1) - _sheet.LeftPixels(_cells.Start.Column)) * 0.75
             End Get
         End Property
 
         Public ReadOnly Property Height As Double
             Get
-                Dim px As Integer = 0
-                For r As Integer = _cells.Start.Row To _cells.End.Row
-                    px += _sheet.RowPixels(r)
-                Next
-                Return px * 0.75
+                Return (_sheet.TopPixels(_cells.End.Row + 1) - _sheet.TopPixels(_cells.Start.Row)) * 0.75
             End Get
         End Property
 
@@ -384,7 +376,7 @@ Namespace Global.ExcelStandIn
 
         Public Property Superscript As Boolean
             Get
-                Return ReadFormats().Skip(_start - 1).Take(_length).All(Function(f) f.Superscript)
+                Return SpanFormats().All(Function(f) f.Superscript)
             End Get
             Set(ByVal value As Boolean)
                 Apply(Sub(f)
@@ -396,7 +388,7 @@ Namespace Global.ExcelStandIn
 
         Public Property Subscript As Boolean
             Get
-                Return ReadFormats().Skip(_start - 1).Take(_length).All(Function(f) f.Subscript)
+                Return SpanFormats().All(Function(f) f.Subscript)
             End Get
             Set(ByVal value As Boolean)
                 Apply(Sub(f)
@@ -411,7 +403,7 @@ Namespace Global.ExcelStandIn
         ''' </summary>
         Public Property FontStyle As String
             Get
-                Dim span = ReadFormats().Skip(_start - 1).Take(_length).ToList()
+                Dim span = SpanFormats().ToList()
                 Dim italic = span.Count > 0 AndAlso span.All(Function(f) f.Italic)
                 Dim bold = span.Count > 0 AndAlso span.All(Function(f) f.Bold)
                 If bold AndAlso italic Then Return "太字 斜体"
@@ -435,6 +427,11 @@ Namespace Global.ExcelStandIn
                 Return _cell.RichText.Text
             End If
             Return If(_cell.Value Is Nothing, String.Empty, Convert.ToString(_cell.Value))
+        End Function
+
+        ''' <summary>The formats of the characters from Start, Length of them.</summary>
+        Private Function SpanFormats() As IEnumerable(Of CharFormat)
+            Return ReadFormats().Skip(_start - 1).Take(_length)
         End Function
 
         ''' <summary>One format per character of the cell's text, from its rich-text runs.</summary>
