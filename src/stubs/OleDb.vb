@@ -319,13 +319,16 @@ Namespace Global.System.Data.OleDb
                 End While
                 table.Columns.Add(unique, types(i))
             Next
+            ' Access gives a DECIMAL(p,s) value with its s decimals: 1234 in DECIMAL(8,3) reads 1234.000.
+            Dim scales(n - 1) As Match
+            For i As Integer = 0 To n - 1
+                scales(i) = DeclaredScale.Match(declared(i))
+            Next
             table.BeginLoadData()
             For Each raw In rows
                 For i As Integer = 0 To n - 1
                     raw(i) = ConvertValue(raw(i), types(i))
-                    ' Access gives a DECIMAL(p,s) value with its s decimals: 1234 in DECIMAL(8,3) reads 1234.000.
-                    Dim scale As Match = DeclaredScale.Match(declared(i))
-                    If scale.Success AndAlso TypeOf raw(i) Is Decimal Then raw(i) = Decimal.Parse(CDec(raw(i)).ToString("F" & scale.Groups(1).Value, CultureInfo.InvariantCulture), CultureInfo.InvariantCulture)
+                    If scales(i).Success AndAlso TypeOf raw(i) Is Decimal Then raw(i) = Decimal.Parse(CDec(raw(i)).ToString("F" & scales(i).Groups(1).Value, CultureInfo.InvariantCulture), CultureInfo.InvariantCulture)
                 Next
                 table.Rows.Add(raw)
             Next
