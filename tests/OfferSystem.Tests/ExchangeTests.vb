@@ -26,18 +26,8 @@ Public Class ExchangeTests
         Directory.Delete(work, True)
     End Sub
 
-    Private Sub Execute(sql As String)
-        Dim d As New DBAccess(db.Path)
-        d.SqlCommandNew(sql)
-        d.SqlCommandExecuteNonQuery(True)
-    End Sub
-
-    Private Function Query(sql As String) As DataTable
-        Return New DBAccess(db.Path).ExecQuery(sql).Tables(0)
-    End Function
-
     Private Function Column(sql As String) As String()
-        Return Query(sql).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray
+        Return db.Query(sql).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString).ToArray
     End Function
 
     ''' <summary>An FM6 row: a 少量新規 form, mol file as hex.</summary>
@@ -116,10 +106,10 @@ Public Class ExchangeTests
         Assert.Equal({Constants.KBN_03_SUBMITTED, Constants.KBN_03_REGISTED}, Column("SELECT JOTAIFLG FROM T1_MOSHIDESYO ORDER BY MOSHIDENO"))
 
         ' The supervisor's MG017 reads it back unchanged.
-        Execute("DELETE FROM T1_MOSHIDESYO")
-        Execute("DELETE FROM T7_MOSHIDESEIBUN")
+        db.Execute("DELETE FROM T1_MOSHIDESYO")
+        db.Execute("DELETE FROM T7_MOSHIDESEIBUN")
         Assert.Equal("", ImportFolder(out, 0))
-        Assert.Equal(Encoding.ASCII.GetBytes("MOL" & vbLf), CType(Query("SELECT MOLFILE FROM T1_MOSHIDESYO").Rows(0)(0), Byte()))
+        Assert.Equal(Encoding.ASCII.GetBytes("MOL" & vbLf), CType(db.Scalar("SELECT MOLFILE FROM T1_MOSHIDESYO"), Byte()))
         Assert.Equal({"00020001"}, Column("SELECT MOSHIDENO FROM T7_MOSHIDESEIBUN"))
     End Sub
 
@@ -133,12 +123,12 @@ Public Class ExchangeTests
         Assert.Equal(1, files)
         Assert.Equal({Hojin & "260001", Hojin & "260002"}, Column("SELECT UKENO FROM T1_MOSHIDESYO ORDER BY MOSHIDENO"))
         Assert.Equal({Constants.KBN_03_REGISTED}, Column("SELECT DISTINCT JOTAIFLG FROM T1_MOSHIDESYO"))
-        Assert.Equal(2, Query("SELECT * FROM T8_MOSHIDEYOTO").Rows.Count)
+        Assert.Equal(2, db.Query("SELECT * FROM T8_MOSHIDEYOTO").Rows.Count)
 
         ' Again: MFW001, the number stays, T7/T8 are replaced.
         Assert.Contains(u.GetMessage("MFW001", Nengetsu, "0002", "00020001"), Import(Fm6Row("00020001")))
         Assert.Equal({Hojin & "260001"}, Column("SELECT UKENO FROM T1_MOSHIDESYO WHERE MOSHIDENO='00020001'"))
-        Assert.Equal(2, Query("SELECT * FROM T7_MOSHIDESEIBUN").Rows.Count)
+        Assert.Equal(2, db.Query("SELECT * FROM T7_MOSHIDESEIBUN").Rows.Count)
     End Sub
 
     <Fact>
@@ -152,15 +142,15 @@ Public Class ExchangeTests
         Assert.Contains("renraku_" & Hojin & "_0002.csvの3行目の申出番号", status)
         Assert.Contains("renraku_" & Hojin & "_0009：" & u.GetMessage("MGE034", "0009"), status)
         Assert.Equal(0, files)
-        Assert.Equal(0, Query("SELECT * FROM T1_MOSHIDESYO").Rows.Count)
+        Assert.Equal(0, db.Query("SELECT * FROM T1_MOSHIDESYO").Rows.Count)
     End Sub
 
     <Fact>
     Public Sub ReceiptNumbersContinueAfterTheYearsHighestAndFillMissingOnes()
         Import(Fm6Row("00020001"))
-        Execute("UPDATE T1_MOSHIDESYO SET UKENO = '" & Hojin & "260007'")
+        db.Execute("UPDATE T1_MOSHIDESYO SET UKENO = '" & Hojin & "260007'")
         Import(Fm6Row("00020002"), Fm6Row("00020003"), Fm6Row("00020004", nendo:="2027"))
-        Execute("UPDATE T1_MOSHIDESYO SET UKENO = NULL WHERE MOSHIDENO = '00020002'")
+        db.Execute("UPDATE T1_MOSHIDESYO SET UKENO = NULL WHERE MOSHIDENO = '00020002'")
         Import(Fm6Row("00020002"))
         Assert.Equal({Hojin & "260007", Hojin & "260010", Hojin & "260009", Hojin & "270001"}, Column("SELECT UKENO FROM T1_MOSHIDESYO ORDER BY MOSHIDENO"))
     End Sub
@@ -233,7 +223,7 @@ Public Class ExchangeTests
         b.InputCsv(m.InputFilePath, m)
         Assert.Equal(u.GetMessage("MFI002", "2", "2"), m.InputKekka)
         Assert.Equal({"2"}, Column("SELECT MOSHIDESU FROM T2_JYURI_HEAD"))
-        Assert.Equal(1.2, CDbl(Query("SELECT KASRYO FROM T1_MOSHIDESYO WHERE MOSHIDENO='00020001'").Rows(0)(0)))
+        Assert.Equal(1.2, CDbl(db.Scalar("SELECT KASRYO FROM T1_MOSHIDESYO WHERE MOSHIDENO='00020001'")))
         Assert.Equal({Constants.KBN_05_SENT, Constants.KBN_05_MODIFICATION}, Column("SELECT SOSHINFLG FROM T1_MOSHIDESYO ORDER BY MOSHIDENO"))
 
         b.GetJyuriHeadData(m)

@@ -11,29 +11,25 @@ Public Class MG001Tests
         db.Dispose()
     End Sub
 
-    Private Function Count(sql As String) As Integer
-        Return CInt(New DBAccess(db.Path).ExecQuery(sql).Tables(0).Rows(0)(0))
-    End Function
-
     <Fact>
     Public Sub EmptyDatabaseAsksForTheImportAndLetsInitIn()
         Assert.False(business.HasImportedSetting())
         business.DoLogin("init", "0000")
         Assert.Equal(Constants.KBN_01_SUPERVISOR, AppStorage.kengen)
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM T4_LOGONINFO WHERE TANTOCODE = 'init'"))
+        Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM T4_LOGONINFO WHERE TANTOCODE = 'init'")))
     End Sub
 
     <Fact>
     Public Sub ImportWritesEveryTableThenStaffLogInAndInitIsRefused()
         Call New SettingFiles().Import()
         Assert.True(business.HasImportedSetting())
-        Assert.Equal("テスト化学株式会社", New DBAccess(db.Path).ExecQuery("SELECT HOJINNAME FROM M1_MOSHIDESYA").Tables(0).Rows(0)(0))
+        Assert.Equal("テスト化学株式会社", db.Scalar("SELECT HOJINNAME FROM M1_MOSHIDESYA"))
 
         business.DoLogin("0002", "pass2")
         Assert.Equal("0002", AppStorage.tantocode)
         Assert.Equal(Constants.KBN_01_PERSON, AppStorage.kengen)
         business.DoLogin("0002", "pass2")
-        Assert.Equal(1, Count("SELECT COUNT(*) FROM T4_LOGONINFO WHERE TANTOCODE = '0002'"))
+        Assert.Equal(1, CInt(db.Scalar("SELECT COUNT(*) FROM T4_LOGONINFO WHERE TANTOCODE = '0002'")))
 
         Dim refused = Assert.Throws(Of BusinessException)(Sub() business.DoLogin("init", "0000"))
         Assert.Equal(New Utils().GetMessage("MGE018"), refused.Message)
@@ -55,7 +51,7 @@ Public Class MG001Tests
         Assert.Contains("tanto.csv", ex.Message)
         Assert.Contains("パスワード", ex.Message)
         Assert.Contains("担当者コード", ex.Message)
-        Assert.Equal(0, Count("SELECT COUNT(*) FROM M1_MOSHIDESYA"))
+        Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM M1_MOSHIDESYA")))
     End Sub
 
     <Fact>

@@ -15,10 +15,6 @@ Public Class MenuTests
         db.Dispose()
     End Sub
 
-    Private Function Query(sql As String) As DataTable
-        Return New DBAccess(db.Path).ExecQuery(sql).Tables(0)
-    End Function
-
     <Fact>
     Public Sub MG002ChangesOwnDataAndPasswordAndTheNewPasswordLogsIn()
         Dim business As New MG002Business
@@ -28,7 +24,7 @@ Public Class MenuTests
         model.Shimei = "鈴木二郎"
         model.NewPassword = "newpw9"
         Assert.True(business.UpdPasswordInfo(model))
-        Assert.Equal("鈴木二郎", Query("SELECT SHIMEI FROM M2_TANTO WHERE TANTOCODE = '0002'").Rows(0)(0))
+        Assert.Equal("鈴木二郎", db.Scalar("SELECT SHIMEI FROM M2_TANTO WHERE TANTOCODE = '0002'"))
         Call New MG001Business().DoLogin("0002", "newpw9")
         Assert.Throws(Of BusinessException)(Sub() Call New MG001Business().DoLogin("0002", "pass2"))
     End Sub
@@ -66,17 +62,12 @@ Public Class MenuTests
 
     <Fact>
     Public Sub MG003DeleteAllMarksOnlyThatMonthOfThatCompany()
-        Dim dba As New DBAccess(db.Path)
         For Each row In {"202604|1234567890123|00010001", "202604|1234567890123|00010002", "202605|1234567890123|00010003", "202604|9999999999999|00010004"}
             Dim v = row.Split("|"c)
-            dba.SqlCommandNew("INSERT INTO T1_MOSHIDESYO (NENGETSU, HOJINNO, MOSHIDENO, MOSHIDEKIND, DELFLG) VALUES (@N, @H, @M, '1', '0')")
-            dba.SqlCommandParametersAdd("N", OleDb.OleDbType.VarWChar, v(0))
-            dba.SqlCommandParametersAdd("H", OleDb.OleDbType.VarWChar, v(1))
-            dba.SqlCommandParametersAdd("M", OleDb.OleDbType.VarWChar, v(2))
-            dba.SqlCommandExecuteNonQuery()
+            db.Execute("INSERT INTO T1_MOSHIDESYO (NENGETSU, HOJINNO, MOSHIDENO, MOSHIDEKIND, DELFLG) VALUES (@P0, @P1, @P2, '1', '0')", v(0), v(1), v(2))
         Next
         Call New MG003Business().All_Del(New MG003Model With {.KaiCode = SettingFiles.HojinNo, .SyoriYear = "2026", .SyoriMonth = "4"})
-        Dim flags = Query("SELECT MOSHIDENO, DELFLG, UPDDATE FROM T1_MOSHIDESYO ORDER BY MOSHIDENO")
+        Dim flags = db.Query("SELECT MOSHIDENO, DELFLG, UPDDATE FROM T1_MOSHIDESYO ORDER BY MOSHIDENO")
         Assert.Equal({"1", "1", "0", "0"}, flags.Rows.Cast(Of DataRow).Select(Function(r) r("DELFLG").ToString))
         Assert.IsType(Of Date)(flags.Rows(0)("UPDDATE"))
     End Sub

@@ -222,9 +222,7 @@ Public Class PrintTests
         Register("0001", Constants.KBN_11_SYORYO)
         AppStorage.tantocode = "0002"
         Register("0002", Constants.KBN_11_SYORYO)
-        Dim d As New DBAccess(db.Path)
-        d.SqlCommandNew("UPDATE M2_TANTO SET DELFLG = '" & Constants.KBN_07_DELETE & "' WHERE TANTOCODE = '0002'")
-        d.SqlCommandExecuteNonQuery()
+        db.Execute("UPDATE M2_TANTO SET DELFLG = '" & Constants.KBN_07_DELETE & "' WHERE TANTOCODE = '0002'")
         Dim b As New MG020Business
         Assert.True(b.TantoExist(New List(Of String) From {"0001"}, SettingFiles.HojinNo, Nengetsu))
         Assert.False(b.TantoExist(New List(Of String) From {"0001", "0002"}, SettingFiles.HojinNo, Nengetsu))

@@ -67,7 +67,7 @@ Public Class RuleTests
         dba.AdpCommandParametersAdd("X", OleDb.OleDbType.VarWChar, "0009")
         Assert.Equal(1, CInt(dba.SqlAdapterFill().Tables(0).Rows(0)(0)))
         dba.Rollback()
-        Assert.Equal(0, CInt(New DBAccess(db.Path).ExecQuery("SELECT COUNT(*) FROM M2_TANTO").Tables(0).Rows(0)(0)))
+        Assert.Equal(0, CInt(db.Scalar("SELECT COUNT(*) FROM M2_TANTO")))
     End Sub
 
     <Fact>

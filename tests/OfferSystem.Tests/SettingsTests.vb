@@ -18,20 +18,6 @@ Public Class SettingsTests
         db.Dispose()
     End Sub
 
-    Private Function Scalar(sql As String) As Object
-        Return New DBAccess(db.Path).ExecQuery(sql).Tables(0).Rows(0)(0)
-    End Function
-
-    Private Sub Exec(sql As String, ParamArray values As Object())
-        Dim dba As New DBAccess(db.Path)
-        dba.SqlCommandNew(sql)
-        For i As Integer = 0 To values.Length - 1
-            dba.SqlCommandParametersAdd("P" & i, If(TypeOf values(i) Is Byte(), OleDb.OleDbType.LongVarBinary, OleDb.OleDbType.VarWChar), values(i))
-        Next
-        dba.SqlCommandExecuteNonQuery()
-        dba.DisConnectDb()
-    End Sub
-
     Private Shared Function Company(no As String, name As String) As MG005Model
         Return New MG005Model With {.kaicode = no, .hojinname = name, .daishimei = "代表　一郎", .yakusyoku = "代表取締役",
             .address = "東京都港区１－２", .henYubinno = "105-0001", .henAddress = "東京都港区１－２", .henHojinname = name,
@@ -50,12 +36,12 @@ Public Class SettingsTests
         Using bmp As New Bitmap(4, 4)
             bmp.Save(png, Imaging.ImageFormat.Png)
         End Using
-        Exec("INSERT INTO T1_MOSHIDESYO (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, TANTOCODE, SYANAINO, UKENO, SOSHINFLG, DELFLG, KOUZOFILE, URAGAKI, YOTOADD_UKENO) " &
+        db.Execute("INSERT INTO T1_MOSHIDESYO (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, TANTOCODE, SYANAINO, UKENO, SOSHINFLG, DELFLG, KOUZOFILE, URAGAKI, YOTOADD_UKENO) " &
              "VALUES ('202604', @P0, @P1, @P2, '0001', 'S001', @P3, @P4, @P5, @P6, @P7, '1111111111111250007')",
              moshideno, no, Constants.KBN_11_TEISEISAN, ukeno, soshinflg, Constants.KBN_07_NOT_DELETE, png.ToArray, Encoding.ASCII.GetBytes("%PDF-1.4 test"))
-        Exec("INSERT INTO T7_MOSHIDESEIBUN (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, RNBN, KASHINNAME) VALUES ('202604', @P0, @P1, @P2, 1, '成分')",
+        db.Execute("INSERT INTO T7_MOSHIDESEIBUN (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, RNBN, KASHINNAME) VALUES ('202604', @P0, @P1, @P2, 1, '成分')",
              moshideno, no, Constants.KBN_11_TEISEISAN)
-        Exec("INSERT INTO T8_MOSHIDEYOTO (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, RNBN, OLDFLG, YOTOCODE) VALUES ('202604', @P0, @P1, @P2, 1, '0', '101')",
+        db.Execute("INSERT INTO T8_MOSHIDEYOTO (NENGETSU, MOSHIDENO, HOJINNO, MOSHIDEKIND, RNBN, OLDFLG, YOTOCODE) VALUES ('202604', @P0, @P1, @P2, 1, '0', '101')",
              moshideno, no, Constants.KBN_11_TEISEISAN)
     End Sub
 
@@ -89,13 +75,13 @@ Public Class SettingsTests
         Assert.False(b.CheckUpdate(Known))
         Assert.True(b.UpdMoshidesya(m))
 
-        Assert.Equal("見本化学（新）", Scalar("SELECT HOJINNAME FROM M1_MOSHIDESYA WHERE HOJINNO = '" & Other & "'"))
-        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM M1_MOSHIDESYA WHERE HOJINNO = '" & Known & "'"))
-        Assert.Equal(Other, Scalar("SELECT HOJINNO FROM M3_TANTOMOUSHIDE"))
-        Assert.Equal(Other & "260001", Scalar("SELECT UKENO FROM T1_MOSHIDESYO WHERE MOSHIDENO = '00010001' AND HOJINNO = '" & Other & "'"))
-        Assert.Equal(Known & "260002", Scalar("SELECT UKENO FROM T1_MOSHIDESYO WHERE MOSHIDENO = '00010002' AND HOJINNO = '" & Other & "'"))
-        Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM T7_MOSHIDESEIBUN WHERE HOJINNO = '" & Other & "'"))
-        Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM T8_MOSHIDEYOTO WHERE HOJINNO = '" & Other & "'"))
+        Assert.Equal("見本化学（新）", db.Scalar("SELECT HOJINNAME FROM M1_MOSHIDESYA WHERE HOJINNO = '" & Other & "'"))
+        Assert.Equal(0L, db.Scalar("SELECT COUNT(*) FROM M1_MOSHIDESYA WHERE HOJINNO = '" & Known & "'"))
+        Assert.Equal(Other, db.Scalar("SELECT HOJINNO FROM M3_TANTOMOUSHIDE"))
+        Assert.Equal(Other & "260001", db.Scalar("SELECT UKENO FROM T1_MOSHIDESYO WHERE MOSHIDENO = '00010001' AND HOJINNO = '" & Other & "'"))
+        Assert.Equal(Known & "260002", db.Scalar("SELECT UKENO FROM T1_MOSHIDESYO WHERE MOSHIDENO = '00010002' AND HOJINNO = '" & Other & "'"))
+        Assert.Equal(2L, db.Scalar("SELECT COUNT(*) FROM T7_MOSHIDESEIBUN WHERE HOJINNO = '" & Other & "'"))
+        Assert.Equal(2L, db.Scalar("SELECT COUNT(*) FROM T8_MOSHIDEYOTO WHERE HOJINNO = '" & Other & "'"))
     End Sub
 
     <Fact>
@@ -133,7 +119,7 @@ Public Class SettingsTests
 
         b.DelTantoInfo(changed)
         Assert.False(b.CheckExistData("0002", "MODIFY"))
-        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM M3_TANTOMOUSHIDE WHERE TANTOCODE = '0002'"))
+        Assert.Equal(0L, db.Scalar("SELECT COUNT(*) FROM M3_TANTOMOUSHIDE WHERE TANTOCODE = '0002'"))
         Assert.Equal("担当0001", b.GetTantoInfoList().Rows(0)("M_SHIMEI"))
         Assert.Equal("統括責任者", b.GetTantoInfoList().Rows(0)("M_KENGEN"))
     End Sub
@@ -160,9 +146,9 @@ Public Class SettingsTests
             ZipFile.ExtractToDirectory(zip, Path.GetDirectoryName(files.Folder))
             files.Import()
             Call New MG001Business().DoLogin("0001", "pass1")
-            Assert.Equal(1L, Scalar2(empty, "SELECT COUNT(*) FROM T1_MOSHIDESYO WHERE LENGTH(URAGAKI) > 0"))
-            Assert.Equal("1111111111111250007", Scalar2(empty, "SELECT YOTOADD_UKENO FROM T1_MOSHIDESYO"))
-            Assert.Equal(1L, Scalar2(empty, "SELECT COUNT(*) FROM T8_MOSHIDEYOTO"))
+            Assert.Equal(1L, empty.Scalar("SELECT COUNT(*) FROM T1_MOSHIDESYO WHERE LENGTH(URAGAKI) > 0"))
+            Assert.Equal("1111111111111250007", empty.Scalar("SELECT YOTOADD_UKENO FROM T1_MOSHIDESYO"))
+            Assert.Equal(1L, empty.Scalar("SELECT COUNT(*) FROM T8_MOSHIDEYOTO"))
         End Using
         OfferModule.accessDbPath = db.Path
         Directory.Delete(folder, True)
@@ -203,7 +189,7 @@ Public Class SettingsTests
     Public Sub DeletedCompanyStillBlocksItsNumberAndFailsTheUpdateCheck()
         Dim b As New MG005Business
         b.InsMoshidesya(Company(Known, "見本化学"))
-        Exec("UPDATE M1_MOSHIDESYA SET DELFLG = @P0", Constants.KBN_07_DELETE)
+        db.Execute("UPDATE M1_MOSHIDESYA SET DELFLG = @P0", Constants.KBN_07_DELETE)
         Assert.True(b.CheckExistData(Known, "TOUROKU"))
         Assert.True(b.CheckUpdate(Known))
         Assert.Equal(0, b.GetMoshidesyaList().Rows.Count)
@@ -262,10 +248,6 @@ Public Class SettingsTests
         Directory.CreateDirectory(model.Folder)
         Call New MG007Business().OutputInitialData(model)
         Return model
-    End Function
-
-    Private Shared Function Scalar2(d As TestDb, sql As String) As Object
-        Return New DBAccess(d.Path).ExecQuery(sql).Tables(0).Rows(0)(0)
     End Function
 
 End Class

@@ -33,13 +33,6 @@ Public Class ViewTests
         Return m
     End Function
 
-    Private Sub Exec(sql As String)
-        Dim dba As New DBAccess(db.Path)
-        dba.SqlCommandNew(sql)
-        dba.SqlCommandExecuteNonQuery()
-        dba.DisConnectDb()
-    End Sub
-
     Private Function SearchRows(Optional change As Action(Of MG010Model) = Nothing) As DataRow()
         Dim m As New MG010Model With {.SyoriYear = "2026", .SyoriMonth = "", .TourokuSave = True, .TourokuTouroku = True,
                                       .KaiCode = SettingFiles.HojinNo, .MoshideKind = Constants.KBN_11_SYORYO}
@@ -126,7 +119,7 @@ Public Class ViewTests
     Public Sub Job4_ModifyRowCarriesTheSentFlagAndAnUnsentOneLoadsForEditing()
         Add("00010001")
         Add("00010002")
-        Exec("UPDATE T1_MOSHIDESYO SET SOSHINFLG = '1' WHERE MOSHIDENO = '00010002'")
+        db.Execute("UPDATE T1_MOSHIDESYO SET SOSHINFLG = '1' WHERE MOSHIDENO = '00010002'")
         Dim m As New MG012Model With {.SyoriYear = "2026", .SyoriMonth = "04", .TourokuSave = True, .TourokuTouroku = True,
                                       .KaiCode = SettingFiles.HojinNo, .MoshideKind = Constants.KBN_11_SYORYO}
         Call New MG012Business().GetSearchResult(m)
@@ -186,8 +179,8 @@ Public Class ViewTests
         Add("00010003", month:="05")
         AppStorage.tantocode = "0002"
         Add("00020001")
-        Exec("UPDATE T1_MOSHIDESYO SET UKENO = '" & SettingFiles.HojinNo & "260007' WHERE MOSHIDENO = '00010001'")
-        Exec("INSERT INTO T3_JYURI_INFO (MOSHIDENO, HOJINNO, NENGETSUDO, SOSHINSU, UKENO) VALUES ('00010003', '" & SettingFiles.HojinNo & "', '202605', 1, 'R3')")
+        db.Execute("UPDATE T1_MOSHIDESYO SET UKENO = '" & SettingFiles.HojinNo & "260007' WHERE MOSHIDENO = '00010001'")
+        db.Execute("INSERT INTO T3_JYURI_INFO (MOSHIDENO, HOJINNO, NENGETSUDO, SOSHINSU, UKENO) VALUES ('00010003', '" & SettingFiles.HojinNo & "', '202605', 1, 'R3')")
         Assert.Equal({"00010001", "00010002", "00020001"}, Search(Sub(m) m.SyoriMonth = "4"))
         Assert.Equal({"00010002"}, Search(Sub(m) m.TourokuTouroku = False))
         Assert.Equal({"00010001", "00010003", "00020001"}, Search(Sub(m) m.TourokuSave = False))
@@ -217,7 +210,7 @@ Public Class ViewTests
         Add("00010001")
         Add("00010002")
         Dim taken = SettingFiles.HojinNo & "260005"
-        Exec("UPDATE T1_MOSHIDESYO SET UKENO = '" & taken & "' WHERE MOSHIDENO = '00010001'")
+        db.Execute("UPDATE T1_MOSHIDESYO SET UKENO = '" & taken & "' WHERE MOSHIDENO = '00010001'")
         Dim b As New MG013Business
         Assert.True(b.CheckUkeNo(taken, "00010002"))
         Assert.False(b.CheckUkeNo(taken, "00010001"))
@@ -234,7 +227,7 @@ Public Class ViewTests
         Dim m = Edit("00010001")
         Dim b As New MG013Business
         Assert.True(b.CheckSentMoshidesyo(m))
-        Exec("UPDATE T1_MOSHIDESYO SET SOSHINFLG = '1' WHERE MOSHIDENO = '00010001'")
+        db.Execute("UPDATE T1_MOSHIDESYO SET SOSHINFLG = '1' WHERE MOSHIDENO = '00010001'")
         Assert.False(b.CheckSentMoshidesyo(m))
     End Sub
 
