@@ -52,13 +52,6 @@ Public Class PrintTests
         Return p
     End Function
 
-    Private Const Ethanol As String = "ethanol" & vbLf & "  test" & vbLf & vbLf &
-        "  3  2  0  0  0  0  0  0  0  0999 V2000" & vbLf &
-        "    0.0000    0.0000    0.0000 C   0  0  0  0  0  0  0  0  0  0  0  0" & vbLf &
-        "    1.2990    0.7500    0.0000 C   0  0  0  0  0  0  0  0  0  0  0  0" & vbLf &
-        "    2.5981    0.0000    0.0000 O   0  0  0  0  0  0  0  0  0  0  0  0" & vbLf &
-        "  1  2  1  0" & vbLf & "  2  3  1  0" & vbLf & "M  END" & vbLf
-
     ''' <summary>Registers an application as MG008's 登録 does (MG008.5.vb SetModel, then InsMoshidesyo).</summary>
     Private Function Register(no As String, kind As String, Optional name As String = "エタノール↓2↑", Optional soseiRows As Integer = 1,
                               Optional uragaki As String = Nothing, Optional subfile As String = Nothing, Optional yotoproof As String = Nothing) As String
@@ -89,7 +82,7 @@ Public Class PrintTests
             New MoshidesyoYotoModel With {.Nengetsu = Nengetsu, .Moshideno = no, .Hojinno = SettingFiles.HojinNo, .Moshidekind = kind, .Rnbn = "1", .Yotocode = "101", .Oldflg = "0"},
             New MoshidesyoYotoModel With {.Nengetsu = Nengetsu, .Moshideno = no, .Hojinno = SettingFiles.HojinNo, .Moshidekind = kind, .Rnbn = "2", .Yotocode = "234", .Oldflg = "0"}}
         If kind = Constants.KBN_11_SYORYO Then
-            m.MolFile = WriteFile("m" & no & ".mol", Encoding.ASCII.GetBytes(Ethanol))
+            m.MolFile = WriteFile("m" & no & ".mol", Encoding.ASCII.GetBytes(EntryTests.Ethanol))
             m.Seijyo = "無色透明の液体"
             m.MoshidesyoModelSei = New List(Of MoshidesyoSeiModel)
             For i = 1 To soseiRows
