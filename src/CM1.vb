@@ -209,52 +209,54 @@ Public Class CM1
         Dim proc As Process
         Dim psi As ProcessStartInfo
 
-        For Each moshideNo In moshideNos
-            MakeReport(moshideNo, kaiCode, Nengetsu, MoshideKind, chkBtsuName, chkKouzouShiki, chkUragaki, filePathList)
-        Next
+        Try
+            For Each moshideNo In moshideNos
+                MakeReport(moshideNo, kaiCode, Nengetsu, MoshideKind, chkBtsuName, chkKouzouShiki, chkUragaki, filePathList)
+            Next
 
-        proc = New Process()
-        psi = New ProcessStartInfo
-        ' This relative path resolves against the current working directory, not
-        ' Application.StartupPath like the other paths.
-        psi.FileName = ".\pdfBox.cmd"
-        psi.CreateNoWindow = True
-        psi.UseShellExecute = False
-        ' Quoted so that paths containing spaces stay one argument.
-        Dim out As String = """" & printFilePath & printFileName & """"
-        Dim outputFilePath As String = printFilePath & printFileName
-        Dim argFiles As New StringBuilder()
-        Dim fileCount As Integer = 1
-        ' Merges in batches: the first call joins two files into print.pdf, and each later call
-        ' passes print.pdf back in with up to two more files. With five files the calls are (1,2),
-        ' (print.pdf,3,4) and (print.pdf,5), each writing print.pdf. List order is page order.
-        If filePathList.Count > 1 Then
-            For Each file In filePathList
-                argFiles.Append(""""c).Append(file).Append(""""c).Append(" ")
-                fileCount += 1
-                If fileCount >= 3 Then
+            proc = New Process()
+            psi = New ProcessStartInfo
+            ' This path resolves against Application.StartupPath like the other paths.
+            psi.FileName = Application.StartupPath & Path.DirectorySeparatorChar & "pdfBox.cmd"
+            psi.CreateNoWindow = True
+            psi.UseShellExecute = False
+            ' Quoted so that paths containing spaces stay one argument.
+            Dim out As String = """" & printFilePath & printFileName & """"
+            Dim outputFilePath As String = printFilePath & printFileName
+            Dim argFiles As New StringBuilder()
+            Dim fileCount As Integer = 1
+            ' Merges in batches: the first call joins two files into print.pdf, and each later call
+            ' passes print.pdf back in with up to two more files. With five files the calls are (1,2),
+            ' (print.pdf,3,4) and (print.pdf,5), each writing print.pdf. List order is page order.
+            If filePathList.Count > 1 Then
+                For Each file In filePathList
+                    argFiles.Append(""""c).Append(file).Append(""""c).Append(" ")
+                    fileCount += 1
+                    If fileCount >= 3 Then
+                        psi.Arguments = argFiles.ToString() & out
+                        Process.Start(psi).WaitForExit()
+                        fileCount = 1
+                        argFiles = New StringBuilder()
+                        argFiles.Append(out).Append(" ")
+                    End If
+                Next
+                If fileCount <> 1 Then
                     psi.Arguments = argFiles.ToString() & out
                     Process.Start(psi).WaitForExit()
-                    fileCount = 1
-                    argFiles = New StringBuilder()
-                    argFiles.Append(out).Append(" ")
                 End If
-            Next
-            If fileCount <> 1 Then
-                psi.Arguments = argFiles.ToString() & out
-                Process.Start(psi).WaitForExit()
+            Else
+                ' A single file is copied instead of merged. If every MakeReport returned False the
+                ' list is empty, and filePathList(0) throws here.
+                File.Copy(filePathList(0), outputFilePath, True)
             End If
-        Else
-            ' A single file is copied instead of merged. If every MakeReport returned False the
-            ' list is empty, and filePathList(0) throws here.
-            File.Copy(filePathList(0), outputFilePath, True)
-        End If
-        ' Excel is released before TMP is deleted, because the workbook copies being edited are in
-        ' that folder. The merge must already have finished, since its inputs are also in TMP.
-        ReleaseExcel()
-        If Directory.Exists(copyFilePath) Then
-            Directory.Delete(copyFilePath, True)
-        End If
+        Finally
+            ' Excel is released before TMP is deleted, because the workbook copies being edited are in
+            ' that folder. The merge must already have finished, since its inputs are also in TMP.
+            ReleaseExcel()
+            If Directory.Exists(copyFilePath) Then
+                Directory.Delete(copyFilePath, True)
+            End If
+        End Try
         Return printFilePath & printFileName
     End Function
     ''' <summary>
@@ -374,7 +376,7 @@ Public Class CM1
             ' other-page marker into the structure cell.
             If Not (IsDBNull(ds.Tables(0).Rows(0)("SUBFILE"))) AndAlso CType(ds.Tables(0).Rows(0)("SUBFILE"), Byte()).Length <> 0 Then
                 Dim sosSubByte() As Byte = ds.Tables(0).Rows(0)("SUBFILE")
-                Using sosfs As New FileStream(attachmentSosPdf, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                Using sosfs As New FileStream(attachmentSosPdf, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                     sosfs.Write(sosSubByte, 0, sosSubByte.Length)
                     System.Threading.Thread.Sleep(1000)
                 End Using
@@ -383,7 +385,7 @@ Public Class CM1
             '用途根拠資料が正常に取得できた場合再度PDFを結合して保存する
             If Not IsDBNull(ds.Tables(0).Rows(0)("YOTOPROOF")) AndAlso CType(ds.Tables(0).Rows(0)("YOTOPROOF"), Byte()).Length <> 0 Then
                 Dim yotoproofByte() As Byte = ds.Tables(0).Rows(0)("YOTOPROOF")
-                Using yoefs As New FileStream(attachmentYot, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                Using yoefs As New FileStream(attachmentYot, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                     yoefs.Write(yotoproofByte, 0, yotoproofByte.Length)
                     System.Threading.Thread.Sleep(1000)
                 End Using
@@ -393,7 +395,7 @@ Public Class CM1
             If chkUragaki AndAlso Not (IsDBNull(ds.Tables(0).Rows(0)("URAGAKI"))) AndAlso CType(ds.Tables(0).Rows(0)("URAGAKI"), Byte()).Length <> 0 Then
                 '再度PDFを結合して保存する
                 Dim uraByte() As Byte = ds.Tables(0).Rows(0)("URAGAKI")
-                Using youfs As New FileStream(attachmentButu, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                Using youfs As New FileStream(attachmentButu, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                     youfs.Write(uraByte, 0, uraByte.Length)
                     System.Threading.Thread.Sleep(1000)
                 End Using
