@@ -194,61 +194,64 @@ Public Class CM1_1
             Directory.CreateDirectory(printFilePath)
         End If
 
-        For Each moshideNo As String In moshideNos
+        Try
+            For Each moshideNo As String In moshideNos
 
-            '申請書毎に帳票を作成
-            MakeReport(moshideNo, kaiCode, Nengetsu, MoshideKind, chkBtsuName, chkUragaki, filePathList)
+                '申請書毎に帳票を作成
+                MakeReport(moshideNo, kaiCode, Nengetsu, MoshideKind, chkBtsuName, chkUragaki, filePathList)
 
-        Next
-
-        Dim cProc As New Process
-        Dim cPsi As New ProcessStartInfo
-        cPsi.FileName = ".\pdfBox.cmd"
-        cPsi.CreateNoWindow = True
-        cPsi.UseShellExecute = False
-        ' The path is quoted for the command line in case it contains spaces. pfp is the same path
-        ' unquoted, for File.Copy.
-        Dim printFilePath2 As String = """" & printFilePath & printFileName & """"
-        Dim pfp As String = Me.printFilePath & Me.printFileName
-
-        'pdfBoxはそのままでは挿入順にファイルを読み込まないため、1度に挿入するファイルが1つの場合挿入せず直接ファイルを出力する
-        Dim sb As New System.Text.StringBuilder
-        Dim cnt As Integer = 1
-        If filePathList.Count > 1 Then
-            For Each filePath In filePathList
-                sb.Append(""""c).Append(filePath).Append(""""c).Append(" ")
-                cnt += 1
-                ' Each pdfBox call merges at most two new files. After the first call, print.pdf
-                ' itself is put first in the next argument list, so the output grows in list
-                ' order: f1+f2, then print+f3+f4, and so on.
-                If cnt >= 3 Then
-                    cPsi.Arguments = sb.ToString + printFilePath2
-                    ' Each merge must finish before the next one starts, since the next call reads
-                    ' the print.pdf this one writes.
-                    Process.Start(cPsi).WaitForExit()
-                    cnt = 1
-                    sb = New System.Text.StringBuilder
-                    sb.Append(printFilePath2).Append(" ")
-                End If
             Next
-            ' With an odd file count one file is still pending. For three files, f1+f2 are merged
-            ' in the loop and print+f3 here.
-            If cnt <> 1 Then
-                cPsi.Arguments = sb.ToString + printFilePath2
-                Process.Start(cPsi).WaitForExit()
+
+            Dim cProc As New Process
+            Dim cPsi As New ProcessStartInfo
+            cPsi.FileName = Application.StartupPath & IO.Path.DirectorySeparatorChar & "pdfBox.cmd"
+            cPsi.CreateNoWindow = True
+            cPsi.UseShellExecute = False
+            ' The path is quoted for the command line in case it contains spaces. pfp is the same path
+            ' unquoted, for File.Copy.
+            Dim printFilePath2 As String = """" & printFilePath & printFileName & """"
+            Dim pfp As String = Me.printFilePath & Me.printFileName
+
+            'pdfBoxはそのままでは挿入順にファイルを読み込まないため、1度に挿入するファイルが1つの場合挿入せず直接ファイルを出力する
+            Dim sb As New System.Text.StringBuilder
+            Dim cnt As Integer = 1
+            If filePathList.Count > 1 Then
+                For Each filePath In filePathList
+                    sb.Append(""""c).Append(filePath).Append(""""c).Append(" ")
+                    cnt += 1
+                    ' Each pdfBox call merges at most two new files. After the first call, print.pdf
+                    ' itself is put first in the next argument list, so the output grows in list
+                    ' order: f1+f2, then print+f3+f4, and so on.
+                    If cnt >= 3 Then
+                        cPsi.Arguments = sb.ToString + printFilePath2
+                        ' Each merge must finish before the next one starts, since the next call reads
+                        ' the print.pdf this one writes.
+                        Process.Start(cPsi).WaitForExit()
+                        cnt = 1
+                        sb = New System.Text.StringBuilder
+                        sb.Append(printFilePath2).Append(" ")
+                    End If
+                Next
+                ' With an odd file count one file is still pending. For three files, f1+f2 are merged
+                ' in the loop and print+f3 here.
+                If cnt <> 1 Then
+                    cPsi.Arguments = sb.ToString + printFilePath2
+                    Process.Start(cPsi).WaitForExit()
+                End If
+            Else
+                'filePathList(0)のファイルをpfpへコピー
+                IO.File.Copy(filePathList(0), pfp, True)
             End If
-        Else
-            'filePathList(0)のファイルをpfpへコピー
-            IO.File.Copy(filePathList(0), pfp, True)
-        End If
 
-        Me.ReleaseExcel()
+        Finally
+            Me.ReleaseExcel()
 
-        ' TMP holds the per-application xlsx and PDF files and the attachments, so it can only be
-        ' removed after the merge. print.pdf lives in printData and survives.
-        If Directory.Exists(copyFilePath) Then
-            Directory.Delete(copyFilePath, True)
-        End If
+            ' TMP holds the per-application xlsx and PDF files and the attachments, so it can only be
+            ' removed after the merge. print.pdf lives in printData and survives.
+            If Directory.Exists(copyFilePath) Then
+                Directory.Delete(copyFilePath, True)
+            End If
+        End Try
 
         Return Me.printFilePath & Me.printFileName
 
@@ -358,7 +361,7 @@ Public Class CM1_1
             If Not IsDBNull(data.Tables(0).Rows(0)("YOTOPROOF")) Then
                 Dim yotoProof As Byte() = CType(data.Tables(0).Rows(0)("YOTOPROOF"), Byte())
                 If yotoProof.Length <> 0 Then
-                    Using fs As New FileStream(yotoProofFileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                    Using fs As New FileStream(yotoProofFileName, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                         fs.Write(yotoProof, 0, yotoProof.Length)
                         'ファイルを書き込んで出力.
                         Threading.Thread.Sleep(1000)
@@ -371,7 +374,7 @@ Public Class CM1_1
                 If Not IsDBNull(data.Tables(0).Rows(0)("URAGAKI")) Then
                     Dim uragaki As Byte() = CType(data.Tables(0).Rows(0)("URAGAKI"), Byte())
                     If uragaki.Length <> 0 Then
-                        Using fs As New FileStream(uragakiFileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                        Using fs As New FileStream(uragakiFileName, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                             fs.Write(uragaki, 0, uragaki.Length)
                             'ファイルを書き込んで出力.
                             Threading.Thread.Sleep(1000)
