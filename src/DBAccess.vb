@@ -194,6 +194,7 @@ Public Class DBAccess
 
     Public Sub Commit()
         tran.Commit()
+        tran = Nothing
     End Sub
 
     Public Sub Rollback()
@@ -204,6 +205,7 @@ Public Class DBAccess
         Catch ex As Exception
 
         End Try
+        tran = Nothing
 
     End Sub
 
@@ -252,7 +254,7 @@ Public Class DBAccess
                     Return DBNull.Value
                 End If
             Case OleDbType.VarWChar, OleDbType.LongVarWChar
-                If Value.ToString.Length > 0 Then
+                If Value IsNot Nothing AndAlso Value.ToString.Length > 0 Then
                     Return Value
                 Else
                     Return DBNull.Value
