@@ -341,13 +341,16 @@ Public Class MG001Business
         tf.TrimWhiteSpace = False
         ' TextFieldParser skips blank lines, so they add no record and do not advance the row
         ' numbers used in messages.
-        While Not tf.EndOfData
-            ' A line the parser cannot split raises MalformedLineException, which leaves this
-            ' method instead of becoming a row error.
-            Dim fieldList As String() = tf.ReadFields
-            result.Add(fieldList)
-        End While
-        tf.Close()
+        Try
+            While Not tf.EndOfData
+                ' A line the parser cannot split raises MalformedLineException, which leaves this
+                ' method instead of becoming a row error.
+                Dim fieldList As String() = tf.ReadFields
+                result.Add(fieldList)
+            End While
+        Finally
+            tf.Close()
+        End Try
         tf = Nothing
 
         Return result
@@ -552,6 +555,10 @@ Public Class MG001Business
 
         'ファイル読込み処理
         Dim recordList As List(Of String()) = getCsvRecordList(filePath)
+        If recordList.Count = 0 Then
+            ' ファイルが空だった場合は空のリストを返す
+            Return result
+        End If
 
         ' ヘッダチェック
         CheckHeaderSettingRenraku(Path.GetFileName(filePath), recordList(0))
