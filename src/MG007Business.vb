@@ -53,6 +53,9 @@ Public Class MG007Business
 
 
             '初期化プランデータフォルダをZIP圧縮
+            If File.Exists(zipPath) Then
+                File.Delete(zipPath)
+            End If
             ZipFile.CreateFromDirectory(compressPath, zipPath)
 
             'ZIPフォルダを移動先に移動
