@@ -401,12 +401,13 @@ Public Class MG007DataAccess
                 extension = ".pdf"
         End Select
 
+        Dim db As Dao.Database = Nothing
+        Dim rs As Dao.Recordset = Nothing
+
         Try
 
-            Dim db As Dao.Database
             Dim engine As New Dao.DBEngine
             db = engine.OpenDatabase(accessDbPath)
-            Dim rs As Dao.Recordset
             rs = db.OpenRecordset("T1_MOSHIDESYO")
 
             Dim dirPath As String = ""
@@ -459,9 +460,13 @@ Public Class MG007DataAccess
                         ' unchanged.
                         If "k".Equals(mode) Then
                             img = imgConv.ConvertFrom(buf)
-                            img.Save(filePath, Imaging.ImageFormat.Gif)
+                            Try
+                                img.Save(filePath, Imaging.ImageFormat.Gif)
+                            Finally
+                                img.Dispose()
+                            End Try
                         Else
-                            Using fs = New FileStream(filePath, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                            Using fs = New FileStream(filePath, FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                                 fs.Write(buf, FILE_OFFSET, buf.Length - FILE_OFFSET)
                             End Using
                         End If
@@ -471,12 +476,17 @@ Public Class MG007DataAccess
                 End While
             End If
 
-            rs.Close()
-            db.Close()
-
         Catch ex As Exception
             ' Rethrows the original exception, so the caller sees where it failed.
             Throw
+
+        Finally
+            If rs IsNot Nothing Then
+                rs.Close()
+            End If
+            If db IsNot Nothing Then
+                db.Close()
+            End If
 
         End Try
 
