@@ -84,9 +84,11 @@ Public Class MG009
         ' ValidateCheck throws on bad input, so parsing only runs on checked text, and mag is
         ' unchanged on failure.
         mag = Double.Parse(BAIRITSU.Text)
+        Dim oldImg As Bitmap = dispImg
         '描画矩形の作成
         SetRetangle()
         KOZOUSHIKI_PIC.Image = dispImg
+        If oldImg IsNot Nothing AndAlso oldImg IsNot dispImg Then oldImg.Dispose()
         KOZOUSHIKI_PIC.Invalidate()
 
     End Sub
