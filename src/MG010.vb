@@ -168,10 +168,12 @@ Public Class MG010
         InitControl()
 
         ' 検索処理
-        SearchProcess()
-
-        ' ロード中フラグをOFF
-        loadFlg = False
+        Try
+            SearchProcess()
+        Finally
+            ' ロード中フラグをOFF
+            loadFlg = False
+        End Try
 
     End Sub
 
