@@ -245,31 +245,35 @@ Partial Public Class MG013
 
     Private Sub Proc_KOZOUSHKI_INPUT_BTN_Click(sender As Object, e As EventArgs)
 
-        Dim ofd As New OpenFileDialog()
-        ofd.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
+        Using ofd As New OpenFileDialog()
+            ofd.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
 
-        ofd.Filter =
-            "Picture|*.bmp;*.jpg;*.gif;*.png;*.exif;*.tiff"
+            ofd.Filter =
+                "Picture|*.bmp;*.jpg;*.gif;*.png;*.exif;*.tiff"
 
-        ' If the dialog is cancelled, the current picture and the state of ALL_VIEW_BTN stay as
-        ' they are.
-        If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            ' If the dialog is cancelled, the current picture and the state of ALL_VIEW_BTN stay as
+            ' they are.
+            If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            Try
-                ' Image.FromFile keeps the source file open for as long as the image exists. An
-                ' unreadable or unsupported file throws here, often as OutOfMemoryException.
-                Dim img = Image.FromFile(ofd.FileName)
+                Try
+                    ' Image.FromFile keeps the source file open for as long as the image exists. An
+                    ' unreadable or unsupported file throws here, often as OutOfMemoryException.
+                    Dim img = Image.FromFile(ofd.FileName)
 
-                KOZOUSHIKI_PIC.Image = img
-                KOZOUSHIKI_PIC.Invalidate()
+                    Dim oldImg = KOZOUSHIKI_PIC.Image
+                    KOZOUSHIKI_PIC.Image = img
+                    If oldImg IsNot Nothing Then oldImg.Dispose()
+                    KOZOUSHIKI_PIC.Invalidate()
 
-                ' The enlarge button is enabled only after a picture has loaded successfully.
-                ALL_VIEW_BTN.Enabled = True
-            Catch ex As Exception
-                Throw New Common.BusinessException(util.GetMessage("MGE007"))
-            End Try
+                    ' The enlarge button is enabled only after a picture has loaded successfully.
+                    ALL_VIEW_BTN.Enabled = True
+                Catch ex As Exception
+                    Throw New Common.BusinessException(util.GetMessage("MGE007"))
+                End Try
 
-        End If
+            End If
+
+        End Using
 
     End Sub
 
