@@ -200,7 +200,7 @@ Public Class MG014
     End Sub
 
     Private Sub Proc_DGV_MOU_INFO_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
-        If Me.M_SANSYO_BTN.Index = e.ColumnIndex Then
+        If Me.M_SANSYO_BTN.Index = e.ColumnIndex AndAlso e.RowIndex >= 0 Then
             ' Rows older than "7.02.00" open MG022 with the row's own company code. Other rows
             ' open MG011 with this screen's kind and company code.
             If util.IsOldVersion(DGV_MOU_INFO.Rows(e.RowIndex).Cells(M_VERSION.Index).Value, "7.02.00") Then
