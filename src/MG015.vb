@@ -289,69 +289,70 @@ Public Class MG015
         modelMG015.InputKekka = String.Empty
 
         ' OpenFileDialogクラスのインスタンスを作成
-        Dim ofd As OpenFileDialog = New OpenFileDialog()
+        Using ofd As OpenFileDialog = New OpenFileDialog()
 
-        ' はじめのフォルダを指定する
-        ofd.InitialDirectory = "C:\"
+            ' はじめのフォルダを指定する
+            ofd.InitialDirectory = "C:\"
 
-        ' [ファイルの種類]に表示される選択肢を指定する
-        ofd.Filter = "CSV|*.csv"
+            ' [ファイルの種類]に表示される選択肢を指定する
+            ofd.Filter = "CSV|*.csv"
 
-        ' タイトルを設定する
-        ofd.Title = "開くファイルを選択してください"
+            ' タイトルを設定する
+            ofd.Title = "開くファイルを選択してください"
 
-        ' ダイアログを表示する
-        If ofd.ShowDialog() = DialogResult.OK Then
-            ' InputKekka was cleared at the start, so any text shown afterwards comes from this
-            ' attempt alone.
-            modelMG015.InputFilePath = ofd.FileName
+            ' ダイアログを表示する
+            If ofd.ShowDialog() = DialogResult.OK Then
+                ' InputKekka was cleared at the start, so any text shown afterwards comes from this
+                ' attempt alone.
+                modelMG015.InputFilePath = ofd.FileName
 
-            ' 事前チェック
-            If businessMG015.CheckError(modelMG015) Then
+                ' 事前チェック
+                If businessMG015.CheckError(modelMG015) Then
 
-                Enabled = False
-                Dim processForm = New ProcessForm()
-                processForm.Show()
-                processForm.Refresh()
+                    Enabled = False
+                    Dim processForm = New ProcessForm()
+                    processForm.Show()
+                    processForm.Refresh()
 
-                Try
+                    Try
 
-                    ' 取込を行う
-                    businessMG015.InputCsv(ofd.FileName, modelMG015)
+                        ' 取込を行う
+                        businessMG015.InputCsv(ofd.FileName, modelMG015)
 
-                    ' Header and grid are re-read after the import so that they show the state the
-                    ' import left.
-                    SetJyuriHeadData()
+                        ' Header and grid are re-read after the import so that they show the state the
+                        ' import left.
+                        SetJyuriHeadData()
 
-                    'グリッドに表示するデータを取得
-                    businessMG015.GetSearchResult(modelMG015)
+                        'グリッドに表示するデータを取得
+                        businessMG015.GetSearchResult(modelMG015)
 
-                    '一覧を更新
-                    DGV_MOU_INFO.DataSource = modelMG015.SearchResult
-                    DGV_MOU_INFO.Update()
+                        '一覧を更新
+                        DGV_MOU_INFO.DataSource = modelMG015.SearchResult
+                        DGV_MOU_INFO.Update()
 
-                    '描画クリア
-                    SEKOU.Text = ""
-                    SHANAINAME.Text = ""
-                    ' The grid was rebound, so the earlier row selection no longer applies.
-                    ERR_MODIFY_BTN.Enabled = False
+                        '描画クリア
+                        SEKOU.Text = ""
+                        SHANAINAME.Text = ""
+                        ' The grid was rebound, so the earlier row selection no longer applies.
+                        ERR_MODIFY_BTN.Enabled = False
 
+                        INPUTKEKKA.Text = modelMG015.InputKekka
+
+                    Catch ex As Exception
+                        Throw
+
+                    Finally
+                        processForm.Close()
+                        Enabled = True
+                    End Try
+
+                Else
+                    ' The check failed; only the result text left in the model is shown, and nothing
+                    ' is imported.
                     INPUTKEKKA.Text = modelMG015.InputKekka
-
-                Catch ex As Exception
-                    Throw
-
-                Finally
-                    processForm.Close()
-                    Enabled = True
-                End Try
-
-            Else
-                ' The check failed; only the result text left in the model is shown, and nothing
-                ' is imported.
-                INPUTKEKKA.Text = modelMG015.InputKekka
+                End If
             End If
-        End If
+        End Using
 
     End Sub
 
