@@ -238,37 +238,38 @@ Public Class MG015Business
         modelFM4InfoList = New List(Of FM4InfoModel)
         Try
             ' TextFieldParserを使用するために参照設定に「Microsoft.VisualBasic」を追加
-            Dim parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(model.InputFilePath, System.Text.Encoding.GetEncoding(932))
-            parser.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
-            ' 区切り文字を,とする
-            parser.Delimiters = New String() {","}
-            ' 各フィールドに含まれる空白が自動的にトリムされるようにする
-            parser.TrimWhiteSpace = True
-            ' An empty file runs no checks, so the result depends only on whatever InputKekka
-            ' already held.
-            While Not parser.EndOfData
-                Dim arr As String() = parser.ReadFields()
-                '1行目はヘッダ情報(受理一覧ヘッダ)
-                '3行目はヘッダ情報(受理結果情報ヘッダ)
-                '2,4行目以降はデータ情報
+            Using parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(model.InputFilePath, System.Text.Encoding.GetEncoding(932))
+                parser.TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
+                ' 区切り文字を,とする
+                parser.Delimiters = New String() {","}
+                ' 各フィールドに含まれる空白が自動的にトリムされるようにする
+                parser.TrimWhiteSpace = True
+                ' An empty file runs no checks, so the result depends only on whatever InputKekka
+                ' already held.
+                While Not parser.EndOfData
+                    Dim arr As String() = parser.ReadFields()
+                    '1行目はヘッダ情報(受理一覧ヘッダ)
+                    '3行目はヘッダ情報(受理結果情報ヘッダ)
+                    '2,4行目以降はデータ情報
 
-                Select Case rowNo
-                    '受理一覧ヘッダ情報ヘッダ
-                    Case 1
-                        CheckErrorJyuriHeadHeader(arr, rowNo, model)
-                        '受理一覧ヘッダ情報コンテンツ
-                    Case 2
-                        CheckErrorJyuriHeadContents(arr, rowNo, model)
-                        '受理結果情報ヘッダ
-                    Case 3
-                        CheckErrorJyuriInfoHeader(arr, rowNo, model)
-                    ' Every row from the fourth on is read as a result row.
-                    Case Else
-                        '受理結果情報コンテンツ
-                        CheckErrorJyuriInfoContents(arr, rowNo, model)
-                End Select
-                rowNo += 1
-            End While
+                    Select Case rowNo
+                        '受理一覧ヘッダ情報ヘッダ
+                        Case 1
+                            CheckErrorJyuriHeadHeader(arr, rowNo, model)
+                            '受理一覧ヘッダ情報コンテンツ
+                        Case 2
+                            CheckErrorJyuriHeadContents(arr, rowNo, model)
+                            '受理結果情報ヘッダ
+                        Case 3
+                            CheckErrorJyuriInfoHeader(arr, rowNo, model)
+                        ' Every row from the fourth on is read as a result row.
+                        Case Else
+                            '受理結果情報コンテンツ
+                            CheckErrorJyuriInfoContents(arr, rowNo, model)
+                    End Select
+                    rowNo += 1
+                End While
+            End Using
 
             ' Each check appends to InputKekka and does not clear it. Any text present counts as
             ' an error, and the MFE027 heading is added only when there is text.
@@ -404,8 +405,8 @@ Public Class MG015Business
             End If
             If util.FileCheckRequired(fields(CSV_HEAD_MOSSU).ToString(), "申出数", rowNo, model.InputFileName, sbErr) Then
                 util.FileCheckNumber(fields(CSV_HEAD_MOSSU).ToString(), "申出数", rowNo, model.InputFileName, sbErr)
-                ' Checked with a length of 4 rather than CSV_MOSRYO_LENGTH.
-                util.FileCheckDigit(fields(CSV_HEAD_MOSSU).ToString(), 4, "申出数", rowNo, model.InputFileName, sbErr)
+                ' Checked with a length of CSV_MOSRYO_LENGTH.
+                util.FileCheckDigit(fields(CSV_HEAD_MOSSU).ToString(), CSV_MOSRYO_LENGTH, "申出数", rowNo, model.InputFileName, sbErr)
             End If
         End If
         model.InputKekka += sbErr.ToString
