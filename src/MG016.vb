@@ -525,7 +525,7 @@ Public Class MG016
     Private Sub Proc_DGV_MOU_INFO_CellContentClick(sender As Object, e As DataGridViewCellEventArgs)
 
         '参照列の場合
-        If Me.M_SANSYO.Index = e.ColumnIndex Then
+        If Me.M_SANSYO.Index = e.ColumnIndex AndAlso e.RowIndex >= 0 Then
             ' Rows older than "7.02.00" open MG022 with the row's own company code. Other rows
             ' open MG011 with this screen's _hojinno and _kind.
             If util.IsOldVersion(DGV_MOU_INFO.Rows(e.RowIndex).Cells(M_VERSION.Index).Value, "7.02.00") Then
