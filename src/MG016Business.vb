@@ -255,7 +255,7 @@ Public Class MG016Business
             ' When no zip exists, nothing is moved and no error is raised.
             If System.IO.File.Exists(model.ZipPath) Then
                 'ファイル名を設定
-                Dim moveToPath = System.IO.Path.ChangeExtension(model.SaveFolderPath & "\" & model.SaveFileName, "zip")
+                Dim moveToPath = model.SaveFolderPath & "\" & model.SaveFileName & ".zip"
 
                 'zipファイルは既に存在する場合、ファイルを削除
                 If System.IO.File.Exists(moveToPath) Then
