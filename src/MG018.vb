@@ -467,7 +467,7 @@ Public Class MG018
     ''' <param name="e"></param>
     Private Sub Proc_DGV_MOU_INFO_CellContentClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs)
 
-        If M_SANSYO_BTN.Index = e.ColumnIndex Then
+        If M_SANSYO_BTN.Index = e.ColumnIndex AndAlso e.RowIndex >= 0 Then
             '【参照】ボタン押下時
 
             If util.IsOldVersion(Me.DGV_MOU_INFO.Rows(e.RowIndex).Cells(M_VERSION.Index).Value, "7.02.00") Then
