@@ -332,7 +332,7 @@ Public Class MG018Business
     ''' </summary>
     Private Function CreateTmpFolder(ByVal model As MG018Model) As Boolean
 
-        ' Any failure returns False instead of throwing.
+        ' Any failure is thrown to the caller.
         Try
             If System.IO.Directory.Exists(tmpPath) Then
                 System.IO.Directory.Delete(tmpPath, True)
@@ -340,7 +340,7 @@ Public Class MG018Business
 
             System.IO.Directory.CreateDirectory(tmpPath)
         Catch ex As Exception
-            Return False
+            Throw
         End Try
 
         Return True
@@ -385,8 +385,8 @@ Public Class MG018Business
         Try
             Dim tmp As String = zipPath
 
-            ' Returns False when there is no archive or when any step fails. This method never
-            ' throws.
+            ' Returns False when there is no archive. A failed step is thrown to the
+            ' caller.
             If System.IO.File.Exists(zipPath) Then
 
                 Dim target As String = System.IO. _
@@ -403,7 +403,7 @@ Public Class MG018Business
                 flg = True
             End If
         Catch ex As Exception
-            Return flg
+            Throw
         End Try
 
         Return flg
