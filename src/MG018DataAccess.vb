@@ -274,7 +274,7 @@ Public Class MG018DataAccess
                 If frontArray.Length > 0 Then
                     '一時ファイルオープン
                     Using fs As New FileStream(uraPath, _
-                                            FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                                            FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                         '用途証明書出力
                         fs.Write(frontArray, 0, frontArray.Length)
 
@@ -289,7 +289,7 @@ Public Class MG018DataAccess
                 If frontArray.Length > 0 Then
                     '一時ファイルオープン
                     Using fs As New FileStream(molPath, _
-                                            FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                                            FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                         'molファイル出力
                         fs.Write(frontArray, 0, frontArray.Length)
 
@@ -304,7 +304,7 @@ Public Class MG018DataAccess
                 If frontArray.Length > 0 Then
                     '一時ファイルオープン
                     Using fs As New FileStream(subPath, _
-                                            FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                                            FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                         '構造Xファイル出力
                         fs.Write(frontArray, 0, frontArray.Length)
 
@@ -319,7 +319,7 @@ Public Class MG018DataAccess
                 If frontArray.Length > 0 Then
                     '一時ファイルオープン
                     Using fs As New FileStream(yotoPath, _
-                                            FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+                                            FileMode.Create, FileAccess.ReadWrite, FileShare.ReadWrite)
                         '用途明示ファイルファイル出力
                         fs.Write(frontArray, 0, frontArray.Length)
 
