@@ -48,7 +48,7 @@ Public Class MG020Business
         '印刷コマンドを動詞に指定する
         proc.StartInfo.Verb = "open"
         '引数に"/t"とプリンター名を指定する
-        proc.StartInfo.Arguments = " /n /t " + file + " """ + model.Printer + """"
+        proc.StartInfo.Arguments = " /n /t """ + file + """ """ + model.Printer + """"
         ' The reader runs without a visible window. It is killed in Finally whether printing
         ' succeeds, times out or fails.
         proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
@@ -57,89 +57,90 @@ Public Class MG020Business
         proc.Start()
 
         Try
-            Dim printer As LocalPrintServer = New LocalPrintServer()
-            ' Polls the queue every SLEEP_TIME (100 ms) for at most TIMEOUT (60000 ms).
-            Using printQueue As PrintQueue = New PrintQueue(printer, model.Printer)
-                Dim watch As Stopwatch = New Stopwatch()                        'タイムアウト監視用
-                Dim spoolingFlg As Boolean = False                              'プリンターに印刷ジョブが渡った事を検出するフラグ
-                Dim finishFlg As Boolean = False                                'スプール完了を検出したら立てるフラグ
-                watch.Start()
-                Dim jobNameFound As Boolean = False
-                Dim job As Printing.PrintSystemJobInfo = Nothing
-                While (Not finishFlg)
-                    'アプリケーションの死活監視
-                    System.Threading.Thread.Sleep(SLEEP_TIME)
-                    ' Keeps the form responsive while this loop blocks the UI thread.
-                    Application.DoEvents()
-                    '印刷後タイムアウト処理
-                    If watch.ElapsedMilliseconds > TIMEOUT Then
-                        'タイムアウトした場合は読み込みかけのジョブが残骸として残るので削除する
-                        'ただし、ジョブが出力されてしまっていた場合はそのまま放置
+            Using printer As LocalPrintServer = New LocalPrintServer()
+                ' Polls the queue every SLEEP_TIME (100 ms) for at most TIMEOUT (60000 ms).
+                Using printQueue As PrintQueue = New PrintQueue(printer, model.Printer)
+                    Dim watch As Stopwatch = New Stopwatch()                        'タイムアウト監視用
+                    Dim spoolingFlg As Boolean = False                              'プリンターに印刷ジョブが渡った事を検出するフラグ
+                    Dim finishFlg As Boolean = False                                'スプール完了を検出したら立てるフラグ
+                    watch.Start()
+                    Dim jobNameFound As Boolean = False
+                    Dim job As Printing.PrintSystemJobInfo = Nothing
+                    While (Not finishFlg)
+                        'アプリケーションの死活監視
+                        System.Threading.Thread.Sleep(SLEEP_TIME)
+                        ' Keeps the form responsive while this loop blocks the UI thread.
+                        Application.DoEvents()
+                        '印刷後タイムアウト処理
+                        If watch.ElapsedMilliseconds > TIMEOUT Then
+                            'タイムアウトした場合は読み込みかけのジョブが残骸として残るので削除する
+                            'ただし、ジョブが出力されてしまっていた場合はそのまま放置
+                            If jobNameFound Then
+                                Try
+                                    job.Cancel()
+                                Catch ex As Exception
+                                    'ジョブが取れなくなっていた場合は出力されたものとして扱う
+                                End Try
+                            End If
+                            'ユーザーにタイムアウトを通知する
+                            Throw New BusinessException("プリンターとの接続に時間がかかっています。" + ControlChars.NewLine +
+                                                        "printDataフォルダに出力されているPDFファイルを直接開いて" + ControlChars.NewLine +
+                                                        "再度印刷してください。")
+                        End If
+                        'プリンターへの接続処理
+                        If Not jobNameFound Then
+                            '印刷キューから自分の出したジョブ名でジョブを探し、ジョブプロパティに渡す
+                            printQueue.Refresh()
+                            Dim jobs As PrintJobInfoCollection = printQueue.GetPrintJobInfoCollection()
+                            For Each jb As PrintSystemJobInfo In jobs
+                                If Not jb Is Nothing Then
+                                    ' Only jobs submitted by the current Windows user whose name ends
+                                    ' in "pdf", case-insensitive, are considered. The first such job
+                                    ' is taken.
+                                    If jb.Submitter = System.Environment.UserName Then
+                                        'アプリケーションの違いによってドキュメント名が変わる事があるのでどちらにも対応するように
+                                        If jb.Name.ToLower.EndsWith(PRINT_EXTENTION.ToLower) Then
+                                            jobNameFound = True Or jb.Name.Trim.Equals(file.Trim)
+                                        Else
+                                            jobNameFound = False
+                                        End If
+                                        If jobNameFound Then
+                                            job = jb
+                                            Exit For
+                                        End If
+                                    End If
+                                End If
+                            Next
+                        End If
+                        'プリンターに渡った後の処理
                         If jobNameFound Then
-                            Try
-                                job.Cancel()
-                            Catch ex As Exception
-                                'ジョブが取れなくなっていた場合は出力されたものとして扱う
-                            End Try
-                        End If
-                        'ユーザーにタイムアウトを通知する
-                        Throw New BusinessException("プリンターとの接続に時間がかかっています。" + ControlChars.NewLine +
-                                                    "printDataフォルダに出力されているPDFファイルを直接開いて" + ControlChars.NewLine +
-                                                    "再度印刷してください。")
-                    End If
-                    'プリンターへの接続処理
-                    If Not jobNameFound Then
-                        '印刷キューから自分の出したジョブ名でジョブを探し、ジョブプロパティに渡す
-                        printQueue.Refresh()
-                        Dim jobs As PrintJobInfoCollection = printQueue.GetPrintJobInfoCollection()
-                        For Each jb As PrintSystemJobInfo In jobs
-                            If Not jb Is Nothing Then
-                                ' Only jobs submitted by the current Windows user whose name ends
-                                ' in "pdf", case-insensitive, are considered. The first such job
-                                ' is taken.
-                                If jb.Submitter = System.Environment.UserName Then
-                                    'アプリケーションの違いによってドキュメント名が変わる事があるのでどちらにも対応するように
-                                    If jb.Name.ToLower.EndsWith(PRINT_EXTENTION.ToLower) Then
-                                        jobNameFound = True Or jb.Name.Trim.Equals(file.Trim)
-                                    Else
-                                        jobNameFound = False
-                                    End If
-                                    If jobNameFound Then
-                                        job = jb
-                                        Exit For
-                                    End If
+                            job.Refresh()
+                            'ジョブ投入後の状態が「保留」「印刷済み」「削除済み」の場合はスプール完了なので一旦フラグを立ててループを抜ける
+                            If (job.JobStatus And PrintJobStatus.Retained) = PrintJobStatus.Retained OrElse
+                                (job.JobStatus And PrintJobStatus.Completed) = PrintJobStatus.Completed OrElse
+                                (job.JobStatus And PrintJobStatus.Deleted) = PrintJobStatus.Deleted Then
+                                finishFlg = True
+                            Else
+                                'エラー状態を検知
+                                If (job.JobStatus And PrintJobStatus.Error) = PrintJobStatus.Error Then
+                                    ' An Error status ends printing with an exception instead of
+                                    ' waiting for the timeout.
+                                    Throw New ApplicationException("印刷中にエラーが発生しました。")
                                 End If
-                            End If
-                        Next
-                    End If
-                    'プリンターに渡った後の処理
-                    If jobNameFound Then
-                        job.Refresh()
-                        'ジョブ投入後の状態が「保留」「印刷済み」「削除済み」の場合はスプール完了なので一旦フラグを立ててループを抜ける
-                        If (job.JobStatus And PrintJobStatus.Retained) = PrintJobStatus.Retained OrElse
-                            (job.JobStatus And PrintJobStatus.Completed) = PrintJobStatus.Completed OrElse
-                            (job.JobStatus And PrintJobStatus.Deleted) = PrintJobStatus.Deleted Then
-                            finishFlg = True
-                        Else
-                            'エラー状態を検知
-                            If (job.JobStatus And PrintJobStatus.Error) = PrintJobStatus.Error Then
-                                ' An Error status ends printing with an exception instead of
-                                ' waiting for the timeout.
-                                Throw New ApplicationException("印刷中にエラーが発生しました。")
-                            End If
 
-                            'スプール中はjobStatusがspoolingになっている
-                            If (job.JobStatus And PrintJobStatus.Spooling) = PrintJobStatus.Spooling Then
-                                spoolingFlg = True
-                                'スプールが完了するとjobStatus=0になるので、初回スプール状態検出後ここにはまった場合スプール完了と判定
-                            ElseIf job.JobStatus = 0 Then
-                                If spoolingFlg Then
-                                    finishFlg = True
+                                'スプール中はjobStatusがspoolingになっている
+                                If (job.JobStatus And PrintJobStatus.Spooling) = PrintJobStatus.Spooling Then
+                                    spoolingFlg = True
+                                    'スプールが完了するとjobStatus=0になるので、初回スプール状態検出後ここにはまった場合スプール完了と判定
+                                ElseIf job.JobStatus = 0 Then
+                                    If spoolingFlg Then
+                                        finishFlg = True
+                                    End If
                                 End If
                             End If
                         End If
-                    End If
-                End While
+                    End While
+                End Using
             End Using
         Catch ex As Exception
             Throw
