@@ -179,8 +179,11 @@ Public Class MG021
     ' * 機能説明　：PDFの画像を表示する
     ' --------------------------------------------------------------------------------------
     Private Sub ShowPdfImage()
+        Dim oldImg As Image = img
+        Dim oldDispImg As Bitmap = dispImg
         'pdfページ読み込み
         img = pdfDoc.Render(pageIndex, 96, 96, False)
+        If oldImg IsNot Nothing Then oldImg.Dispose()
         '前頁ボタン・可能ボタンの設定を行う
         SetMoveBtn()
         'Image,Bitmap,Rectangle初期化
@@ -188,6 +191,7 @@ Public Class MG021
         ' With AutoSize, the picture box takes the image's size, which sets the panel's scroll
         ' range.
         MOUSHIDE_PIC.Image = dispImg
+        If oldDispImg IsNot Nothing AndAlso oldDispImg IsNot dispImg Then oldDispImg.Dispose()
         MOUSHIDE_PIC.Invalidate()
     End Sub
 
