@@ -730,8 +730,7 @@ Public Class MoshidesyoModel
         Set(value As String)
             _subFile = value
 
-            ' Unlike MolFile, an empty or Nothing path leaves SubFileBynary unchanged, so bytes
-            ' from an earlier file stay in place.
+            ' As with MolFile, an empty or Nothing path clears SubFileBynary.
             If Not value = String.Empty Then
                 Using fs As New FileStream(value, FileMode.Open, FileAccess.Read)
                     Dim bin As Byte() = New Byte(CInt(fs.Length - 1)) {}
@@ -739,6 +738,8 @@ Public Class MoshidesyoModel
                     fs.Close()
                     Me.SubFileBynary = bin
                 End Using
+            Else
+                Me.SubFileBynary = New Byte() {}
             End If
         End Set
     End Property
@@ -752,8 +753,7 @@ Public Class MoshidesyoModel
         Set(value As String)
             _yotoProof = value
 
-            ' As with SubFile, an empty or Nothing path leaves YotoProofBynary unchanged, so bytes
-            ' from an earlier file stay in place.
+            ' As with SubFile, an empty or Nothing path clears YotoProofBynary.
             If Not value = String.Empty Then
                 Using fs As New FileStream(value, FileMode.Open, FileAccess.Read)
                     Dim bin As Byte() = New Byte(CInt(fs.Length - 1)) {}
@@ -761,6 +761,8 @@ Public Class MoshidesyoModel
                     fs.Close()
                     Me.YotoProofBynary = bin
                 End Using
+            Else
+                Me.YotoProofBynary = New Byte() {}
             End If
         End Set
     End Property
