@@ -26,7 +26,7 @@ Public Class BaseDataAccess
 
         'ガベージコレクター(GC)に破棄したこと(Dispose()済みであること)を通知し、
         '勝手に(デストラクター(ファイナライザー)を使って)Dispose()されないようにする
-        GC.SuppressFinalize(True)
+        GC.SuppressFinalize(Me)
     End Sub
 
     ''' <summary>
