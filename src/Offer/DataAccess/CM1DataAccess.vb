@@ -120,6 +120,7 @@ Public Class CM1DataAccess
         sql.Append(" [T1].[MOSHIDENO] = ").Append(dba.GetParametersSqlItem("MOSHIDENO"))
         sql.Append(" AND [T1].[HOJINNO] = ").Append(dba.GetParametersSqlItem("HOJINNO"))
         sql.Append(" AND [T1].[NENGETSU] = ").Append(dba.GetParametersSqlItem("NENGETSU"))
+        sql.Append(" AND [T1].[DELFLG] = ").Append(dba.GetParametersSqlItem("DELFLG"))
 
         dba.SqlAdapterNew(sql.ToString)
 
