@@ -54,26 +54,31 @@ Public Class MG017Business
         tfp.Delimiters = New String() {","}
         'フィールドの前後にあるスペースは削除しない
         tfp.TrimWhiteSpace = False
-        'データを読み込む
-        While tfp.EndOfData = False
-            '現在の行を読み込む
-            Dim strList As String() = tfp.ReadFields()
-            returnList.Add(strList)
-        End While
-
-        '後始末
-        tfp.Close()
+        Try
+            'データを読み込む
+            While tfp.EndOfData = False
+                '現在の行を読み込む
+                Dim strList As String() = tfp.ReadFields()
+                returnList.Add(strList)
+            End While
+        Finally
+            '後始末
+            tfp.Close()
+        End Try
         tfp = Nothing
         Return returnList
     End Function
     Public Function getSettingRenraku(filePath As String, ByVal zipFolderPath As String, ByRef resultMessage As StringBuilder) As List(Of ExFM6Model)
         Dim returnList As New List(Of ExFM6Model)
-        ' A missing header file returns an empty list without a message, unlike the component and
-        ' use files, which report MFE007.
+        ' A missing or empty header file returns an empty list without a message, unlike the
+        ' component and use files, which report MFE007.
         If Not File.Exists(filePath) Then
             Return returnList
         End If
         Dim dataList As List(Of String()) = getCsvRecordList(filePath)
+        If dataList.Count = 0 Then
+            Return returnList
+        End If
         ' The header must match all 39 column names exactly and in order. On a mismatch nothing
         ' from the file is read.
         If Not CheckHeaderSettingRenraku(dataList(0)) Then
