@@ -10,18 +10,18 @@ Public Class DialogUtils
     ' Zipダイアログ表示 (Open)
     Public Shared Function ShowSelectZipDialog() As String
         Dim retPath As String = ""
-        Dim openFileDialog As New OpenFileDialog()
-        ' An empty filter lists all files.
-        openFileDialog.Filter = ""
-        openFileDialog.Title = "初期設定ファイルを選択してください"
-        ' RestoreDirectory puts the current directory back after the dialog closes.
-        openFileDialog.RestoreDirectory = True
+        Using openFileDialog As New OpenFileDialog()
+            ' An empty filter lists all files.
+            openFileDialog.Filter = ""
+            openFileDialog.Title = "初期設定ファイルを選択してください"
+            ' RestoreDirectory puts the current directory back after the dialog closes.
+            openFileDialog.RestoreDirectory = True
 
-        ' Cancel returns an empty string, as the other two dialogs also do.
-        If openFileDialog.ShowDialog() = DialogResult.OK Then
-            retPath = openFileDialog.FileName
-        End If
-        openFileDialog = Nothing
+            ' Cancel returns an empty string, as the other two dialogs also do.
+            If openFileDialog.ShowDialog() = DialogResult.OK Then
+                retPath = openFileDialog.FileName
+            End If
+        End Using
 
         Return retPath
     End Function
@@ -29,18 +29,18 @@ Public Class DialogUtils
     ' CSV出力ダイアログ表示 (Save)
     Public Shared Function ShowSaveFileDialog(fileName As String, fileFilter As String) As String
         Dim retPath As String = String.Empty
-        Dim saveFileDialog As New SaveFileDialog()
-        saveFileDialog.FileName = fileName
-        saveFileDialog.Filter = fileFilter
-        ' Always opens in DIALOG_INITIAL_DIRECTORY_PATH. fileFilter uses the "text|pattern" form
-        ' of CSV_FILTER.
-        saveFileDialog.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
+        Using saveFileDialog As New SaveFileDialog()
+            saveFileDialog.FileName = fileName
+            saveFileDialog.Filter = fileFilter
+            ' Always opens in DIALOG_INITIAL_DIRECTORY_PATH. fileFilter uses the "text|pattern" form
+            ' of CSV_FILTER.
+            saveFileDialog.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
 
-        If saveFileDialog.ShowDialog() = DialogResult.OK Then
-            retPath = saveFileDialog.FileName
-        End If
+            If saveFileDialog.ShowDialog() = DialogResult.OK Then
+                retPath = saveFileDialog.FileName
+            End If
 
-        saveFileDialog = Nothing
+        End Using
         Return retPath
     End Function
 
@@ -51,15 +51,15 @@ Public Class DialogUtils
     ''' <remarks></remarks>
     Public Shared Function ShowSelectFolderDialog(selectedPath As String) As String
         Dim retPath As String = String.Empty
-        Dim ofd As New FolderBrowserDialog()
-        ' selectedPath sets the folder selected when the dialog opens.
-        ofd.SelectedPath = selectedPath
+        Using ofd As New FolderBrowserDialog()
+            ' selectedPath sets the folder selected when the dialog opens.
+            ofd.SelectedPath = selectedPath
 
-        If ofd.ShowDialog() = DialogResult.OK Then
-            retPath = ofd.SelectedPath
-        End If
+            If ofd.ShowDialog() = DialogResult.OK Then
+                retPath = ofd.SelectedPath
+            End If
 
-        ofd = Nothing
+        End Using
         Return retPath
     End Function
 #End Region

@@ -294,49 +294,50 @@ Public Class MG008Business
     ''' </summary>
     Public Function InputFile(ByRef model As MG008Model, fileCategory As String) As Boolean
 
-        Dim openFileDialog As New OpenFileDialog()
+        Using openFileDialog As New OpenFileDialog()
 
-        openFileDialog.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
-        openFileDialog.Filter = "PDF|*.pdf"
-        If openFileDialog.ShowDialog() = DialogResult.OK Then
+            openFileDialog.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
+            openFileDialog.Filter = "PDF|*.pdf"
+            If openFileDialog.ShowDialog() = DialogResult.OK Then
 
-            Try
-                'fsにオープンするPDFフォルダを指定
-                Dim fs As New System.IO.FileStream(openFileDialog.FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                Try
+                    'fsにオープンするPDFフォルダを指定
+                    Dim fs As New System.IO.FileStream(openFileDialog.FileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
 
-                'ファイルサイズをバイナリに変換(空のバイナリを作成)
-                Dim Pdf(CInt(fs.Length) - 1) As Byte
+                    'ファイルサイズをバイナリに変換(空のバイナリを作成)
+                    Dim Pdf(CInt(fs.Length) - 1) As Byte
 
-                'fsのデータ全部をバイナリに読み込み
-                fs.Read(Pdf, 0, Pdf.Length)
+                    'fsのデータ全部をバイナリに読み込み
+                    fs.Read(Pdf, 0, Pdf.Length)
 
-                'クローズ
-                fs.Close()
+                    'クローズ
+                    fs.Close()
 
 
-                '画面の区分{ 0:案内、1:用徒証明、2:裏書 }
-                Select Case fileCategory
-                    '案内図
-                    Case "0"
-                        model.SubFileBynary = Pdf
+                    '画面の区分{ 0:案内、1:用徒証明、2:裏書 }
+                    Select Case fileCategory
+                        '案内図
+                        Case "0"
+                            model.SubFileBynary = Pdf
 
-                        '用徒証明図
-                    Case "1"
-                        model.YotoProofBynary = Pdf
+                            '用徒証明図
+                        Case "1"
+                            model.YotoProofBynary = Pdf
 
-                        '裏書
-                    Case "2"
-                        model.UragakiFile = Pdf
+                            '裏書
+                        Case "2"
+                            model.UragakiFile = Pdf
 
-                End Select
+                    End Select
 
-            Catch ex As Exception
-                Throw New BusinessException(utils.GetMessage("MGE007"))
-            End Try
+                Catch ex As Exception
+                    Throw New BusinessException(utils.GetMessage("MGE007"))
+                End Try
 
-        Else
-            Return False
-        End If
+            Else
+                Return False
+            End If
+        End Using
 
         Return True
     End Function

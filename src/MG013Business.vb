@@ -247,41 +247,42 @@ Public Class MG013Business
     ''' file, stores nothing and still returns True.
     ''' </summary>
     Public Function InputFile(ByRef model As MG013Model, fileCategory As String) As Boolean
-        Dim fileDialog As OpenFileDialog = New OpenFileDialog
-        Dim fs As FileStream
+        Using fileDialog As OpenFileDialog = New OpenFileDialog
+            Dim fs As FileStream
 
-        fileDialog.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
-        fileDialog.Filter = "PDF|*.pdf"
+            fileDialog.InitialDirectory = Constants.DIALOG_INITIAL_DIRECTORY_PATH
+            fileDialog.Filter = "PDF|*.pdf"
 
-        If fileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
-            Try
-                fs = New FileStream(fileDialog.FileName, FileMode.Open, FileAccess.Read)
-                ' The buffer holds the whole file. A file longer than Integer.MaxValue bytes makes
-                ' CInt throw, which surfaces as MGE007 like any other read error.
-                Dim readByte(CInt(fs.Length) - 1) As Byte
-                fs.Read(readByte, 0, readByte.Length)
-                fs.Close()
+            If fileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+                Try
+                    fs = New FileStream(fileDialog.FileName, FileMode.Open, FileAccess.Read)
+                    ' The buffer holds the whole file. A file longer than Integer.MaxValue bytes makes
+                    ' CInt throw, which surfaces as MGE007 like any other read error.
+                    Dim readByte(CInt(fs.Length) - 1) As Byte
+                    fs.Read(readByte, 0, readByte.Length)
+                    fs.Close()
 
-                Select Case fileCategory
-                    '第3種用添付
-                    Case "0"
-                        model.SubFileBynary = readByte
-                    '用途説明書
-                    Case "1"
-                        model.YotoProofBynary = readByte
-                    '裏書き
-                    Case "2"
-                        model.UragakiFile = readByte
-                End Select
+                    Select Case fileCategory
+                        '第3種用添付
+                        Case "0"
+                            model.SubFileBynary = readByte
+                        '用途説明書
+                        Case "1"
+                            model.YotoProofBynary = readByte
+                        '裏書き
+                        Case "2"
+                            model.UragakiFile = readByte
+                    End Select
 
-            Catch ex As Exception
-                ' Every failure while opening or reading is reported as the MGE007 business
-                ' message instead of the original exception.
-                Throw New Common.BusinessException(utils.GetMessage("MGE007"))
-            End Try
-        Else
-            Return False
-        End If
+                Catch ex As Exception
+                    ' Every failure while opening or reading is reported as the MGE007 business
+                    ' message instead of the original exception.
+                    Throw New Common.BusinessException(utils.GetMessage("MGE007"))
+                End Try
+            Else
+                Return False
+            End If
+        End Using
 
         Return True
 
