@@ -191,6 +191,10 @@ Public Class ExchangeTests
         Assert.Equal({Constants.KBN_05_SENT, Constants.KBN_05_UNSENT}, Column("SELECT SOSHINFLG FROM T1_MOSHIDESYO ORDER BY MOSHIDENO"))
         Assert.Equal({"1"}, Column("SELECT SOSHINSU FROM T6_SOSHINKANRI"))
 
+        ' A save folder that is gone fails the send, and the form stays unsent.
+        Assert.ThrowsAny(Of Exception)(Function() b.OutputData(Grid({"x", "00020002", Hojin & "260002"}), 0, 1, Path.Combine(work, "gone"), MG018Screen))
+        Assert.Equal({Constants.KBN_05_SENT, Constants.KBN_05_UNSENT}, Column("SELECT SOSHINFLG FROM T1_MOSHIDESYO ORDER BY MOSHIDENO"))
+
         ' The month's next send is number 2.
         b.OutputData(Grid({"x", "00020002", Hojin & "260002"}), 0, 1, out, MG018Screen)
         Assert.True(File.Exists(Path.Combine(out, Hojin & "moushide_arc2.zip")))

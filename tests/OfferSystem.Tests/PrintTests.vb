@@ -11,15 +11,19 @@ Public Class PrintTests
     Private Const Nengetsu As String = "202604"
     Private ReadOnly db As New TestDb
     Private ReadOnly work As String = Path.Combine(Path.GetTempPath(), "print_" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly startFolder As String = Environment.CurrentDirectory
 
     Public Sub New()
         Call New SettingFiles().Import()
         AppStorage.tantocode = "0001"
         AppStorage.pgid = "MG008"
         Directory.CreateDirectory(work)
+        ' The program may be started from another folder than its own.
+        Environment.CurrentDirectory = work
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Environment.CurrentDirectory = startFolder
         db.Dispose()
         Directory.Delete(work, True)
     End Sub
