@@ -125,7 +125,7 @@ Public Class MG017
         End If
 
         Dim insCount As Integer = 0
-        Dim errorCount As Integer = 0
+        Dim importedFileCount As Integer = 0
 
         ' The buttons are disabled only after the checks that can throw, and the Finally block
         ' always enables them again.
@@ -155,7 +155,7 @@ Public Class MG017
             For Each fileName As String In fileNames
 
                 Dim errorMsg As New StringBuilder
-                Dim startFormCount As Integer = errorCount
+                Dim startImportedFileCount As Integer = importedFileCount
 
                 Dim tmpDir As String = expandToDir & IO.Path.DirectorySeparatorChar & Path.GetFileNameWithoutExtension(fileName)
                 ' ExtractToDirectory fails if a file it would write already exists, so a folder
@@ -199,7 +199,7 @@ Public Class MG017
                         If businessMG017.CheckTantoCode(dataList, errorMsg) = False Then
                             Me.DO_STATUS.Text += folderName & "：" & util.GetMessage("MGE034", errorMsg.ToString) & vbCrLf
                         Else
-                            businessMG017.InsDataForSetting(dataList, dataListSeikyu, dataListYoto, insCount, errorCount, errorMsg)
+                            businessMG017.InsDataForSetting(dataList, dataListSeikyu, dataListYoto, insCount, importedFileCount, errorMsg)
                             If (errorMsg.Length > 0) Then
                                 Me.DO_STATUS.Text += errorMsg.ToString
                             End If
@@ -211,10 +211,10 @@ Public Class MG017
                 Me.DO_STATUS_BAR.Value += 1
                 Me.FILE_COUNT.Text = String.Format(fileCountTemplate, Me.DO_STATUS_BAR.Value, modelMG017.fileCount.ToString)
 
-                ' Only archives whose processing raised errorCount are queued for the move to the
-                ' DATA folder. Files rejected at the read, check or person-code stage leave
-                ' errorCount unchanged and stay in place.
-                If errorCount > startFormCount Then
+                ' Only archives that were imported and committed, raising importedFileCount, are
+                ' queued for the move to the DATA folder. Files rejected at the read, check or
+                ' person-code stage leave importedFileCount unchanged and stay in place.
+                If importedFileCount > startImportedFileCount Then
                     afterFiles.Add(fileName)
                 End If
 
@@ -248,7 +248,7 @@ Public Class MG017
         End Try
 
         'メッセージ
-        util.ShowPopupInfoMessage(util.GetMessage("MFI002", errorCount.ToString(), insCount.ToString()))
+        util.ShowPopupInfoMessage(util.GetMessage("MFI002", importedFileCount.ToString(), insCount.ToString()))
 
     End Sub
 
