@@ -56,7 +56,7 @@ Public Class PrintTests
         Return p
     End Function
 
-    ''' <summary>Registers an application as MG008's 登録 does (MG008.5.vb SetModel, then InsMoshidesyo).</summary>
+    ''' <summary>Registers an application as MG008's 登録 does (MG008.Display.vb SetModel, then InsMoshidesyo).</summary>
     Private Function Register(no As String, kind As String, Optional name As String = "エタノール↓2↑", Optional soseiRows As Integer = 1,
                               Optional uragaki As String = Nothing, Optional subfile As String = Nothing, Optional yotoproof As String = Nothing) As String
         Dim m As New MG008Model
