@@ -250,8 +250,6 @@ Public Class MG016Business
     ''' <remarks></remarks>
     Private Sub MoveZipFolder(model As MG016Model)
         Try
-            Dim zipPath = model.ZipPath
-
             ' When no zip exists, nothing is moved and no error is raised.
             If System.IO.File.Exists(model.ZipPath) Then
                 'ファイル名を設定
@@ -264,7 +262,7 @@ Public Class MG016Business
                 End If
 
                 'zipファイルの移動
-                System.IO.File.Move(zipPath, moveToPath)
+                System.IO.File.Move(model.ZipPath, moveToPath)
             End If
         Catch ex As Exception
             '例外をログファイルに記録

@@ -383,8 +383,6 @@ Public Class MG018Business
         Dim flg As Boolean = False
 
         Try
-            Dim tmp As String = zipPath
-
             ' Returns False when there is no archive. A failed step is thrown to the
             ' caller.
             If System.IO.File.Exists(zipPath) Then
@@ -399,7 +397,7 @@ Public Class MG018Business
                     System.IO.File.Delete(target)
                 End If
 
-                System.IO.File.Move(tmp, target)
+                System.IO.File.Move(zipPath, target)
                 flg = True
             End If
         Catch ex As Exception
