@@ -333,15 +333,11 @@ Public Class MG018Business
     Private Function CreateTmpFolder(ByVal model As MG018Model) As Boolean
 
         ' Any failure is thrown to the caller.
-        Try
-            If System.IO.Directory.Exists(tmpPath) Then
-                System.IO.Directory.Delete(tmpPath, True)
-            End If
+        If System.IO.Directory.Exists(tmpPath) Then
+            System.IO.Directory.Delete(tmpPath, True)
+        End If
 
-            System.IO.Directory.CreateDirectory(tmpPath)
-        Catch ex As Exception
-            Throw
-        End Try
+        System.IO.Directory.CreateDirectory(tmpPath)
 
         Return True
 
@@ -382,27 +378,23 @@ Public Class MG018Business
 
         Dim flg As Boolean = False
 
-        Try
-            ' Returns False when there is no archive. A failed step is thrown to the
-            ' caller.
-            If System.IO.File.Exists(zipPath) Then
+        ' Returns False when there is no archive. A failed step is thrown to the
+        ' caller.
+        If System.IO.File.Exists(zipPath) Then
 
-                Dim target As String = System.IO. _
-                Path.ChangeExtension(targetPath + System.IO. _
-                    Path.DirectorySeparatorChar + newFileName, "zip")
+            Dim target As String = System.IO. _
+            Path.ChangeExtension(targetPath + System.IO. _
+                Path.DirectorySeparatorChar + newFileName, "zip")
 
-                ' File.Move throws if the target exists, so an older archive of the same name is
-                ' replaced.
-                If System.IO.File.Exists(target) Then
-                    System.IO.File.Delete(target)
-                End If
-
-                System.IO.File.Move(zipPath, target)
-                flg = True
+            ' File.Move throws if the target exists, so an older archive of the same name is
+            ' replaced.
+            If System.IO.File.Exists(target) Then
+                System.IO.File.Delete(target)
             End If
-        Catch ex As Exception
-            Throw
-        End Try
+
+            System.IO.File.Move(zipPath, target)
+            flg = True
+        End If
 
         Return flg
     End Function
