@@ -42,9 +42,9 @@ Module OfferModule
         objXmlDocument.Load(iniFilePath)
 
         ' Both nodes are required. SelectSingleNode returns Nothing for an absent node, and
-        ' reading InnerXml then throws.
-        Dim accdbFilePath As String = objXmlDocument.SelectSingleNode(FILE_PATH_NODE).InnerXml
-        Dim accdbFileName As String = objXmlDocument.SelectSingleNode(FILE_NAME_NODE).InnerXml
+        ' reading InnerText then throws.
+        Dim accdbFilePath As String = objXmlDocument.SelectSingleNode(FILE_PATH_NODE).InnerText
+        Dim accdbFileName As String = objXmlDocument.SelectSingleNode(FILE_NAME_NODE).InnerText
 
         ' For example, C:\db and Offer.accdb give C:\db\Offer.accdb.
         accessDbPath = accdbFilePath & "\" & accdbFileName

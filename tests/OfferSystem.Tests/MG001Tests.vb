@@ -13,6 +13,17 @@ Public Class MG001Tests
 
     <Fact>
     Public Sub EmptyDatabaseAsksForTheImportAndLetsInitIn()
+        ' The start reads the database folder from mdb\Moushide.ini as text, "&" included.
+        Dim ini As String = IO.Path.Combine(Application.StartupPath, "mdb", "Moushide.ini")
+        Dim saved As String = IO.File.ReadAllText(ini)
+        Try
+            IO.File.WriteAllText(ini, saved.Replace("<accdbFilePath>mdb<", "<accdbFilePath>R&amp;D<"))
+            OfferModule.SetAccessDbPath()
+            Assert.Equal("R&D\Moushide.db", OfferModule.accessDbPath)
+        Finally
+            IO.File.WriteAllText(ini, saved)
+            OfferModule.accessDbPath = db.Path
+        End Try
         Assert.False(business.HasImportedSetting())
         business.DoLogin("init", "0000")
         Assert.Equal(Constants.KBN_01_SUPERVISOR, AppStorage.kengen)
