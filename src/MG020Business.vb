@@ -95,12 +95,12 @@ Public Class MG020Business
                             For Each jb As PrintSystemJobInfo In jobs
                                 If Not jb Is Nothing Then
                                     ' Only jobs submitted by the current Windows user whose name ends
-                                    ' in "pdf", case-insensitive, are considered. The first such job
-                                    ' is taken.
+                                    ' in "pdf", case-insensitive, and is this file's path or file name
+                                    ' are considered. The first such job is taken.
                                     If jb.Submitter = System.Environment.UserName Then
                                         'アプリケーションの違いによってドキュメント名が変わる事があるのでどちらにも対応するように
                                         If jb.Name.ToLower.EndsWith(PRINT_EXTENTION.ToLower) Then
-                                            jobNameFound = True Or jb.Name.Trim.Equals(file.Trim)
+                                            jobNameFound = jb.Name.Trim.Equals(file.Trim) OrElse jb.Name.Trim.Equals(Path.GetFileName(file.Trim))
                                         Else
                                             jobNameFound = False
                                         End If
